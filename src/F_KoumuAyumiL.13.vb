@@ -8,8 +8,6 @@ Imports ComDB.Pub
 Partial Public Class F_KoumuAyumiL
     Inherits ComControl.ComHimaFormC
 
-    Public Property SelectedIndexesList() As List(Of Integer)
-
     ''' <summary>
     ''' Styles one cell addressed by 1-based row and column numbers. Locked is cleared so the cell
     ''' stays editable if the sheet is protected.

@@ -7,11 +7,6 @@ Partial Public Class F_KoumuAyumiL
 #Region "＜ExcelCreator＞"
 
 
-    ''' <summary>
-    ''' 自動選択されているgakkiのリスト
-    ''' </summary>
-    Public Property SelectedIndexesList As List(Of Integer)
-
 #End Region
 
 #Region "学期別項目集計セット"

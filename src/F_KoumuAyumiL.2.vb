@@ -26,7 +26,6 @@ Partial Public Class F_KoumuAyumiL
 
     'テンキー設定フラグ
     Public Property TenkeySet() As Boolean = False
-    Public Property SelectedIndexesList() As List(Of Integer)
 
     Private _HojoHyokaFlg As Boolean = False
 

@@ -393,7 +393,7 @@ Partial Public Class F_KoumuAyumiL
 #End Region
 
 #Region "ExcelRWボタン"
-    Private Sub btnExcelRW_Click()
+    Private Sub btnExcelRW_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExcelRW.Click
         ' Pending grid edits are saved before Excel reads or writes, and a failed save stops here.
         If ProcExecute() = False Then Exit Sub
         Using f As New PRJ_ExcelReadWrite.F_ReadWriteSelect

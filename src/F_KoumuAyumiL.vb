@@ -50,7 +50,6 @@ Partial Public Class F_KoumuAyumiL
     Private _HyokaHyotei As List(Of HyokaHyoteiSubject)
     Private _TC_PRINT_DEFAULT As ComTeacher.TC_PRINT_DEFAULT
     Private _TC_PRINT_DEFAULT_AYUMI As ComTeacher.TC_PRINT_DEFAULT
-    Private _OutPutDateCol As Integer
     ''' <summary>
     ''' Starts as Nothing, so readers must allow for no control having been stored yet.
     ''' </summary>
@@ -58,7 +57,6 @@ Partial Public Class F_KoumuAyumiL
 
 #Region "変数定義"
 
-    Public ReadOnly HYOTEI_KBN As Integer   '評定区分
 
     '計3分割以上した場合の1/3
 

@@ -371,10 +371,4 @@ Partial Public Class F_SyokenKoumu
 
     End Function
 
-    Private Sub xxx(ByVal sender As Object, ByVal e As EventArgs) Handles FpSpread1.Enter
-    End Sub
-
-    Private Sub yyy(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.EnterCellEventArgs) Handles FpSpread1.EnterCell
-    End Sub
-
 End Class

@@ -19,9 +19,6 @@ Partial Public Class F_SyokenKoumu
         End Set
     End Property
 
-    Public Property DataType As データ種別
-    Public Property ItemType As Integer
-
     ''' <summary>
     ''' The auto-phrase dialog is closed only if it was ever created, and before the base handler
     ''' runs, so it does not stay open after this form goes.

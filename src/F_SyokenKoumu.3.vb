@@ -87,7 +87,6 @@ Partial Public Class F_SyokenKoumu
 
 #Region "■コントロールの配置"
 
-    Public Property DataType As データ種別
 #End Region
 
 

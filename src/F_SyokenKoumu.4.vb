@@ -475,7 +475,7 @@ Partial Public Class F_SyokenKoumu
         _DotokuAyumi = Nothing
 
     End Sub
-    Private Sub DotokuAyumi_SelectedChangedJido(ByVal prmJidoId As String)
+    Private Sub DotokuAyumi_SelectedChangedJido(ByVal prmJidoId As String) Handles _DotokuAyumi.SelectedChangedJido
 
         ' The search starts at row 1 and uses the same pupil-id Tag as column 1 elsewhere. The
         ' first match wins, and the active column is kept.
@@ -514,7 +514,7 @@ Partial Public Class F_SyokenKoumu
 
     End Sub
 
-    Private Sub btnExcelRW_Click()
+    Private Sub btnExcelRW_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExcelRW.Click
 
         If Not ProcExecute() Then Exit Sub
 

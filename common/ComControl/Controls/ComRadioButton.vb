@@ -1,0 +1,8 @@
+Namespace ComControl
+
+    ''' <summary>The program's radio button.</summary>
+    Public Class ComRadioButton
+        Inherits RadioButton
+    End Class
+
+End Namespace
