@@ -1,5 +1,5 @@
 Imports System.IO
-Imports System.Runtime.InteropServices
+Imports Marshal = Microsoft.Office.Interop.Excel.Marshal
 Imports ComShare
 Imports ComShare.clsReiwa
 Imports ComShare.GL

@@ -297,10 +297,10 @@ Partial Public Class F_AYUMI_SOUGOU
                             ' Only the COM references are released here; the shapes stay on the
                             ' sheet. The comment box is left without text.
                             If textboxHeader IsNot Nothing Then
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(textboxHeader)
+                                Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(textboxHeader)
                             End If
                             If textboxComment IsNot Nothing Then
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(textboxComment)
+                                Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(textboxComment)
                             End If
                         End Try
 
@@ -320,24 +320,24 @@ Partial Public Class F_AYUMI_SOUGOU
                     ' closed without saving because Save already ran, and Excel is quit before its
                     ' reference is released.
                     If oldXlsRange IsNot Nothing Then
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(oldXlsRange)
+                        Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(oldXlsRange)
                     End If
                     If oldXlsSheet IsNot Nothing Then
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(oldXlsSheet)
+                        Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(oldXlsSheet)
                     End If
                     If oldXlsSheets IsNot Nothing Then
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(oldXlsSheets)
+                        Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(oldXlsSheets)
                     End If
                     If oldXlsBook IsNot Nothing Then
                         oldXlsBook.Close(False)
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(oldXlsBook)
+                        Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(oldXlsBook)
                     End If
                     If oldXlsBooks IsNot Nothing Then
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(oldXlsBooks)
+                        Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(oldXlsBooks)
                     End If
                     If oldXlsApp IsNot Nothing Then
                         oldXlsApp.Quit()
-                        System.Runtime.InteropServices.Marshal.ReleaseComObject(oldXlsApp)
+                        Microsoft.Office.Interop.Excel.Marshal.ReleaseComObject(oldXlsApp)
                     End If
                     ''作成したexcelプロセスを追跡して終了
                     ComShare.clsExcel.EndProcess(formarPid, laterPid)

@@ -12,7 +12,7 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Imports Office = Microsoft.Office.Core
 Imports C_CL = ComDB.DBTCn.G_CL
 Imports C_TCN = ComDB.DBTCn.G_TCN
-Imports System.Runtime.InteropServices
+Imports Marshal = Microsoft.Office.Interop.Excel.Marshal
 
 Partial Public Class F_KoumuAyumiL
     Inherits ComControl.ComHimaFormC

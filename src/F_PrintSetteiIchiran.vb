@@ -30,7 +30,19 @@ Public Class F_PrintSetteiIchiran
     Public Property _TC_PRINT_DEFAULT As TC_PRINT_DEFAULT = Nothing
     ''' <summary>Title of _TC_PRINT_DEFAULT when it is stored new.</summary>
     Public Property FormName As String = String.Empty
-    Public Property Orientation As FarPoint.Win.Spread.PrintOrientation = FarPoint.Win.Spread.PrintOrientation.Portrait
+    ''' <summary>Paper direction: the 縦 / 横 choice of pnlPrintInfo, which PrintSpread prints with.</summary>
+    Public Property Orientation As FarPoint.Win.Spread.PrintOrientation
+        Get
+            Return If(DirectionButton("横").Checked, FarPoint.Win.Spread.PrintOrientation.Landscape, FarPoint.Win.Spread.PrintOrientation.Portrait)
+        End Get
+        Set(ByVal value As FarPoint.Win.Spread.PrintOrientation)
+            DirectionButton(If(value = FarPoint.Win.Spread.PrintOrientation.Landscape, "横", "縦")).Checked = True
+        End Set
+    End Property
+
+    Private Function DirectionButton(ByVal text As String) As RadioButton
+        Return pnlPrintInfo.Controls.OfType(Of RadioButton)().First(Function(r) r.Text = text)
+    End Function
 
     ''' <summary>Top margin of the printed page; the stamp boxes need room above the list.</summary>
     Public Property PrintTopMargin As Integer
@@ -90,10 +102,19 @@ Public Class F_PrintSetteiIchiran
             hyokaLabels(i).Visible = (i < hyokaDankai)
             texts(i).Visible = (i < hyokaDankai)
         Next
+        ' The shown grades are packed from the left of the grade rows, three to a row.
         Dim hyoteiLabels() As Label = {lblHyotei5, lblHyotei4, lblHyotei3, lblHyotei2, lblHyotei1}
+        Dim labelTops() As Integer = {lblHyotei5.Top, lblHyotei2.Top}
+        Dim textTops() As Integer = {txtHyotei5.Top, txtHyotei2.Top}
+        Dim shown As Integer = 0
         For i As Integer = 0 To 4
             hyoteiLabels(i).Visible = HyoteiVisible AndAlso (5 - i) <= hyoteiDankai
             texts(5 + i).Visible = hyoteiLabels(i).Visible
+            If hyoteiLabels(i).Visible Then
+                hyoteiLabels(i).Location = New Point(hyokaLabels(shown Mod 3).Left, labelTops(shown \ 3))
+                texts(5 + i).Location = New Point(texts(shown Mod 3).Left, textTops(shown \ 3))
+                shown += 1
+            End If
         Next
 
         '検印
@@ -113,7 +134,6 @@ Public Class F_PrintSetteiIchiran
 
     Protected Overrides Sub OKProc()
         If ExecMode = 起動モード.印刷 Then
-            FpSpread.ActiveSheet.PrintInfo.Orientation = Me.Orientation
             PrintSpread()
         End If
     End Sub

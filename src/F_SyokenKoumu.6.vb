@@ -10,7 +10,7 @@ Imports ComTeacher
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports Office = Microsoft.Office.Core
 Imports XlCreator = AdvanceSoftware.ExcelCreator
-Imports System.Runtime.InteropServices
+Imports Marshal = Microsoft.Office.Interop.Excel.Marshal
 Imports Microsoft.Office.Interop.Excel
 Partial Public Class F_SyokenKoumu
     Inherits ComControl.ComHimaFormC

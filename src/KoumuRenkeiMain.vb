@@ -12,6 +12,9 @@ Module KoumuRenkeiMain
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
 
+        ' The printer's stand-in writes the printed pages as images into this folder.
+        FarPoint.Win.Spread.FpSpread.PrintOutputFolder = ComShare.INI.PrintFolder
+
         Dim db As New ComDB.clsDB(ComShare.INI.DatabaseFile)
         db.Connect()
         Try

@@ -32,6 +32,10 @@ Namespace ComClass
             Return Find(jidoId & "/" & gaki)
         End Function
 
+        ''' <summary>Writes the list inside the caller's transaction.</summary>
+        Public Sub updateD_AYUMI_JIDO()
+            Update()
+        End Sub
 
     End Class
 

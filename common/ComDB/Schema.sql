@@ -109,3 +109,9 @@ INSERT INTO S_SEIKATSU_YOSU_DEFAULT (Nen, Gaki, RenNo, Komoku, Yosu)
  SELECT N.Nen, G.Gaki, I.RenNo, I.Komoku, I.Yosu FROM N, G, I;
 
 INSERT INTO M_KENIN (KeninCd, KeninNm) VALUES (0, 'なし'), (1, '1'), (2, '2'), (3, '3'), (4, '4'), (5, '5');
+
+-- Dialogs (ComDialog 文例, PRJ_MimamoriNote みまもりノート).
+-- A teacher's model sentences for findings; SubjectCd/BunreiKbn = the two halves of the 文例区分 code.
+CREATE TABLE M_BUNREI (BunreiId INTEGER PRIMARY KEY AUTOINCREMENT, TeacherId TEXT NOT NULL, SubjectCd INTEGER NOT NULL, BunreiKbn INTEGER NOT NULL, Bunrei TEXT NOT NULL);
+-- Observation notes about pupils (KirokuDate yyyy/MM/dd).
+CREATE TABLE D_MIMAMORI (MimamoriId INTEGER PRIMARY KEY AUTOINCREMENT, JidoId TEXT NOT NULL, KirokuDate TEXT NOT NULL DEFAULT '', Comment TEXT NOT NULL DEFAULT '', TeacherId TEXT NOT NULL DEFAULT '');

@@ -653,6 +653,13 @@ Namespace ComSpread
         End Sub
 
         ''' <summary>Adds lines on the chosen sides of every cell of the block, keeping lines already there.</summary>
+        ''' <summary>The lines of one cell.</summary>
+        Public Sub CustomCellSetLineOnly(r As Integer, c As Integer, lineColor As Color, lineWidth As Integer,
+                                         Optional blnLeft As Boolean = False, Optional blnTop As Boolean = False,
+                                         Optional blnRight As Boolean = False, Optional blnBottom As Boolean = False)
+            CustomCellSetLineOnly(r, c, r, c, lineColor, lineWidth, blnLeft, blnTop, blnRight, blnBottom)
+        End Sub
+
         Public Sub CustomCellSetLineOnly(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer, lineColor As Color, lineWidth As Integer,
                                          Optional blnLeft As Boolean = False, Optional blnTop As Boolean = False,
                                          Optional blnRight As Boolean = False, Optional blnBottom As Boolean = False)

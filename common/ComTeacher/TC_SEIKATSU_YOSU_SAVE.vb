@@ -64,6 +64,11 @@ Namespace ComTeacher
             Return New ComDB.MyLList(Of TC_SEIKATSU_YOSU_SAVE)(LIST.Where(Function(x) x.Gaki = gaki).OrderBy(Function(x) x.Sort).ThenBy(Function(x) x.RenNo))
         End Function
 
+        ''' <summary>The number of shown items of the grade and term.</summary>
+        Public Function GetDisplayCount(ByVal nen As Integer, ByVal gaki As Integer) As Integer
+            Return LIST.Where(Function(x) x.HyojiFlg <> 0 AndAlso x.Nen = nen AndAlso x.Gaki = gaki).Count()
+        End Function
+
         ''' <summary>Puts the items of the grade and term into Sort order within the list.</summary>
         Public Sub Sort(ByVal nen As Integer, ByVal gaki As Integer)
             Dim part As List(Of TC_SEIKATSU_YOSU_SAVE) = LIST.Where(Function(x) x.Nen = nen AndAlso x.Gaki = gaki).ToList()

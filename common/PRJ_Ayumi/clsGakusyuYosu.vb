@@ -81,32 +81,32 @@ Namespace PRJ_Ayumi
         ''' else from the unit tests. OK when pasted.
         ''' </summary>
         Public Function ProcPasteHyoka(ByVal owner As IWin32Window) As DialogResult
-            Dim gaki As Integer = ComShare.GL.clsGlobal.G_Gaki
-            Dim ayumi As Boolean = IsAyumi(PasteExecMode)
             Using f As New F_AyumiPaste1
                 f.ExecMode = PasteExecMode
                 f.HyoteiAutoFlg = HyoteiAutoFlg
-                f.Subjects = SubjectChoices(ayumi, gaki)
+                f.Subjects = SubjectChoices(IsAyumi(PasteExecMode), ComShare.GL.clsGlobal.G_Gaki)
                 If f.ShowDialog(owner) <> DialogResult.OK Then Return DialogResult.Cancel
-                ReloadTests()
-                For Each jd As ComClass.JD_BASE In Pupils()
-                    For Each s As Integer In f.SelectedSubjects
-                        For Each k As Integer In Viewpoints(ayumi, gaki, s)
-                            Dim v As String
-                            If ayumi Then
-                                v = TestHyoka(jd.JidoId, gaki, s, k)
-                            Else
-                                v = SidoTestHyoka(jd.JidoId, gaki, s, k)
-                            End If
-                            SetHyoka(ayumi, jd.JidoId, gaki, s, k, v, f.Uwagaki)
-                        Next
-                    Next
-                    If HyoteiAutoFlg Then SetHyoteiAuto(ayumi, jd.JidoId, gaki, f.SelectedSubjects)
-                Next
+                PasteHyoka(f.SelectedSubjects, f.Uwagaki)
             End Using
-            Save(ayumi)
             Return DialogResult.OK
         End Function
+
+        ''' <summary>The paste of ProcPasteHyoka for the chosen subjects.</summary>
+        Friend Sub PasteHyoka(ByVal subjects As IEnumerable(Of Integer), ByVal uwagaki As Boolean)
+            Dim gaki As Integer = ComShare.GL.clsGlobal.G_Gaki
+            Dim ayumi As Boolean = IsAyumi(PasteExecMode)
+            ReloadTests()
+            For Each jd As ComClass.JD_BASE In Pupils()
+                For Each s As Integer In subjects
+                    For Each k As Integer In Viewpoints(ayumi, gaki, s)
+                        Dim v As String = If(ayumi, TestHyoka(jd.JidoId, gaki, s, k), SidoTestHyoka(jd.JidoId, gaki, s, k))
+                        SetHyoka(ayumi, jd.JidoId, gaki, s, k, v, uwagaki)
+                    Next
+                Next
+                If HyoteiAutoFlg Then SetHyoteiAuto(ayumi, jd.JidoId, gaki, subjects)
+            Next
+            Save(ayumi)
+        End Sub
 
         ''' <summary>The report-card viewpoint's test result, as the evaluation screen shows it beside the cell.</summary>
         Private Function TestHyoka(ByVal jidoId As String, ByVal gaki As Integer, ByVal subjectCd As Integer, ByVal kantenCd As Integer) As String
@@ -145,43 +145,46 @@ Namespace PRJ_Ayumi
         ''' another. OK when pasted.
         ''' </summary>
         Public Function ProcPasteAyumiHyoka(ByVal owner As IWin32Window) As DialogResult
-            Dim gaki As Integer = ComShare.GL.clsGlobal.G_Gaki
             Using f As New F_AyumiPaste3
                 f.ExecMode = AyumiPasteExecMode
                 f.HyoteiAutoFlg = HyoteiAutoFlg
                 If f.ShowDialog(owner) <> DialogResult.OK Then Return DialogResult.Cancel
-                Dim levels As Integer = GakDankai(gaki)
-                Dim dankai As Integer = HyoteiDankai(gaki)
-                For Each jd As ComClass.JD_BASE In Pupils()
-                    For Each s As Integer In SidoSubjects()
-                        If f.P_評価 Then
-                            For Each p As Integer In Viewpoints(False, gaki, s)
-                                Dim hyokas As List(Of String) = C_CL.L_JD_AYUMI_HYOKA.LIST.Where(
-                                    Function(x) x.JidoId = jd.JidoId AndAlso x.Gaki = gaki AndAlso x.SubjectCd = s AndAlso x.PKantenCd = p AndAlso
-                                                Not String.IsNullOrEmpty(x.Hyoka)).Select(Function(x) x.Hyoka).ToList()
-                                SetHyoka(False, jd.JidoId, gaki, s, p, CombineABC(hyokas, levels), f.Uwagaki)
-                            Next
-                        End If
-                        If f.P_評定 Then
-                            Dim h As Integer = C_CL.L_JD_AYUMI_HYOTEI.FindData(jd.JidoId, gaki, s).Hyotei
-                            If h > 0 Then
-                                If dankai <> 3 AndAlso dankai > 1 Then h = CInt(Math.Floor((h - 1) / (dankai - 1) * 2 + 0.5)) + 1
-                                Dim t As ComClass.JD_SIDO_HYOTEI = C_CL.L_JD_SIDO_HYOTEI.FindData(jd.JidoId, gaki, s)
-                                If f.Uwagaki OrElse t.Hyotei <= 0 Then
-                                    t.JidoId = jd.JidoId
-                                    t.Gaki = gaki
-                                    t.SubjectCd = s
-                                    t.Hyotei = Math.Max(1, Math.Min(3, h))
-                                    C_CL.L_JD_SIDO_HYOTEI.SetData(t)
-                                End If
-                            End If
-                        End If
-                    Next
-                Next
+                PasteAyumiHyoka(f.P_評価, f.P_評定, f.Uwagaki)
             End Using
-            Save(False)
             Return DialogResult.OK
         End Function
+
+        ''' <summary>The paste of ProcPasteAyumiHyoka.</summary>
+        Friend Sub PasteAyumiHyoka(ByVal hyoka As Boolean, ByVal hyotei As Boolean, ByVal uwagaki As Boolean)
+            Dim gaki As Integer = ComShare.GL.clsGlobal.G_Gaki
+            Dim levels As Integer = GakDankai(gaki)
+            Dim dankai As Integer = HyoteiDankai(gaki)
+            For Each jd As ComClass.JD_BASE In Pupils()
+                For Each s As Integer In SidoSubjects()
+                    If hyoka Then
+                        For Each p As Integer In Viewpoints(False, gaki, s)
+                            Dim hyokas As List(Of String) = C_CL.L_JD_AYUMI_HYOKA.LIST.Where(
+                                Function(x) x.JidoId = jd.JidoId AndAlso x.Gaki = gaki AndAlso x.SubjectCd = s AndAlso x.PKantenCd = p AndAlso
+                                            Not String.IsNullOrEmpty(x.Hyoka)).Select(Function(x) x.Hyoka).ToList()
+                            SetHyoka(False, jd.JidoId, gaki, s, p, CombineABC(hyokas, levels), uwagaki)
+                        Next
+                    End If
+                    If hyotei Then
+                        Dim h As Integer = C_CL.L_JD_AYUMI_HYOTEI.FindData(jd.JidoId, gaki, s).Hyotei
+                        If h <= 0 Then Continue For
+                        If dankai <> 3 Then h = CInt(Math.Floor((h - 1) / (dankai - 1) * 2 + 0.5)) + 1
+                        Dim t As ComClass.JD_SIDO_HYOTEI = C_CL.L_JD_SIDO_HYOTEI.FindData(jd.JidoId, gaki, s)
+                        If Not uwagaki AndAlso t.Hyotei > 0 Then Continue For
+                        t.JidoId = jd.JidoId
+                        t.Gaki = gaki
+                        t.SubjectCd = s
+                        t.Hyotei = Math.Max(1, Math.Min(3, h))
+                        C_CL.L_JD_SIDO_HYOTEI.SetData(t)
+                    End If
+                Next
+            Next
+            Save(False)
+        End Sub
 
 #End Region
 
@@ -195,64 +198,69 @@ Namespace PRJ_Ayumi
         ''' items from the same items of the terms. OK when pasted.
         ''' </summary>
         Public Function ProcPasteNenkanHyoka(ByVal owner As IWin32Window) As DialogResult
-            Dim nenkan As Integer = ComDB.HaniKoumu.学年末
-            Dim terms As List(Of Integer) = C_SY.L_SY_GAKI.FindList(C_TC.D_TC_INFO.Gakisei).Select(Function(g) g.Gaki).Where(Function(g) g <> nenkan).ToList()
             Using f As New F_AyumiPasteNenkan
                 f.ExecMode = NenkanPasteExecMode
                 f.HyoteiAutoFlg = HyoteiAutoFlg
                 If f.ShowDialog(owner) <> DialogResult.OK Then Return DialogResult.Cancel
-
-                If NenkanPasteExecMode = F_AyumiPasteNenkan.起動モード._9_校務支援用 Then
-                    For Each jd As ComClass.JD_BASE In Pupils()
-                        For Each item As ComTeacher.TC_SEIKATSU_YOSU_SAVE In C_TCN.L_TC_SEIKATSU_YOSU_SAVE.FindList(nenkan)
-                            Dim vals As New List(Of String)
-                            For Each g As Integer In terms
-                                vals.Add(C_CL.L_JD_AYUMI_SEIKATSU.FindData(jd.JidoId, g, item.RenNo).Hyoka)
-                            Next
-                            Dim v As String = FromTerms(vals, f.P_貼り付け元)
-                            Dim r As ComClass.JD_AYUMI_SEIKATSU = C_CL.L_JD_AYUMI_SEIKATSU.FindData(jd.JidoId, nenkan, item.RenNo)
-                            If String.IsNullOrEmpty(v) OrElse (Not f.Uwagaki AndAlso Not String.IsNullOrEmpty(r.Hyoka)) Then Continue For
-                            r.JidoId = jd.JidoId
-                            r.Gaki = nenkan
-                            r.RenNo = item.RenNo
-                            r.Hyoka = v
-                            r.UpdFlg = 1
-                            C_CL.L_JD_AYUMI_SEIKATSU.SetData(r)
-                        Next
-                    Next
-                    SaveSeikatsu()
-                    Return DialogResult.OK
-                End If
-
-                Dim ayumi As Boolean = (NenkanPasteExecMode = F_AyumiPasteNenkan.起動モード.通知表)
-                If f.P_貼り付け元 = F_AyumiPasteNenkan.貼り付け元.テスト Then ReloadTests()
-                For Each jd As ComClass.JD_BASE In Pupils()
-                    Dim subjects As List(Of Integer) = If(ayumi, C_TCN.L_TC_GAKUSYU_YOSU_KOUMU.GetYukoSubjects(nenkan), SidoSubjects())
-                    For Each s As Integer In subjects
-                        For Each k As Integer In Viewpoints(ayumi, nenkan, s)
-                            Dim v As String
-                            If f.P_貼り付け元 = F_AyumiPasteNenkan.貼り付け元.テスト Then
-                                v = If(ayumi, TestHyoka(jd.JidoId, nenkan, s, k), SidoTestHyoka(jd.JidoId, nenkan, s, k))
-                            Else
-                                Dim vals As New List(Of String)
-                                For Each g As Integer In terms
-                                    If ayumi Then
-                                        vals.Add(C_CL.L_JD_AYUMI_HYOKA.FindData(jd.JidoId, g, s, k).Hyoka)
-                                    Else
-                                        vals.Add(C_CL.L_JD_SIDO_HYOKA.FindData(jd.JidoId, g, s, k).Hyoka)
-                                    End If
-                                Next
-                                v = FromTerms(vals, f.P_貼り付け元)
-                            End If
-                            SetHyoka(ayumi, jd.JidoId, nenkan, s, k, v, f.Uwagaki)
-                        Next
-                    Next
-                    If HyoteiAutoFlg Then SetHyoteiAuto(ayumi, jd.JidoId, nenkan, subjects)
-                Next
-                Save(ayumi)
+                PasteNenkanHyoka(f.P_貼り付け元, f.Uwagaki)
             End Using
             Return DialogResult.OK
         End Function
+
+        ''' <summary>The paste of ProcPasteNenkanHyoka.</summary>
+        Friend Sub PasteNenkanHyoka(ByVal src As F_AyumiPasteNenkan.貼り付け元, ByVal uwagaki As Boolean)
+            Dim nenkan As Integer = ComDB.HaniKoumu.学年末
+            Dim terms As List(Of Integer) = C_SY.L_SY_GAKI.FindList(C_TC.D_TC_INFO.Gakisei).Select(Function(g) g.Gaki).Where(Function(g) g <> nenkan).ToList()
+
+            If NenkanPasteExecMode = F_AyumiPasteNenkan.起動モード._9_校務支援用 Then
+                For Each jd As ComClass.JD_BASE In Pupils()
+                    For Each item As ComTeacher.TC_SEIKATSU_YOSU_SAVE In C_TCN.L_TC_SEIKATSU_YOSU_SAVE.FindList(nenkan)
+                        Dim vals As New List(Of String)
+                        For Each g As Integer In terms
+                            vals.Add(C_CL.L_JD_AYUMI_SEIKATSU.FindData(jd.JidoId, g, item.RenNo).Hyoka)
+                        Next
+                        Dim v As String = FromTerms(vals, src)
+                        Dim r As ComClass.JD_AYUMI_SEIKATSU = C_CL.L_JD_AYUMI_SEIKATSU.FindData(jd.JidoId, nenkan, item.RenNo)
+                        If String.IsNullOrEmpty(v) OrElse (Not uwagaki AndAlso Not String.IsNullOrEmpty(r.Hyoka)) Then Continue For
+                        r.JidoId = jd.JidoId
+                        r.Gaki = nenkan
+                        r.RenNo = item.RenNo
+                        r.Hyoka = v
+                        r.UpdFlg = 1
+                        C_CL.L_JD_AYUMI_SEIKATSU.SetData(r)
+                    Next
+                Next
+                SaveSeikatsu()
+                Exit Sub
+            End If
+
+            Dim ayumi As Boolean = (NenkanPasteExecMode = F_AyumiPasteNenkan.起動モード.通知表)
+            If src = F_AyumiPasteNenkan.貼り付け元.テスト Then ReloadTests()
+            Dim subjects As List(Of Integer) = If(ayumi, C_TCN.L_TC_GAKUSYU_YOSU_KOUMU.GetYukoSubjects(nenkan), SidoSubjects())
+            For Each jd As ComClass.JD_BASE In Pupils()
+                For Each s As Integer In subjects
+                    For Each k As Integer In Viewpoints(ayumi, nenkan, s)
+                        Dim v As String
+                        If src = F_AyumiPasteNenkan.貼り付け元.テスト Then
+                            v = If(ayumi, TestHyoka(jd.JidoId, nenkan, s, k), SidoTestHyoka(jd.JidoId, nenkan, s, k))
+                        Else
+                            Dim vals As New List(Of String)
+                            For Each g As Integer In terms
+                                If ayumi Then
+                                    vals.Add(C_CL.L_JD_AYUMI_HYOKA.FindData(jd.JidoId, g, s, k).Hyoka)
+                                Else
+                                    vals.Add(C_CL.L_JD_SIDO_HYOKA.FindData(jd.JidoId, g, s, k).Hyoka)
+                                End If
+                            Next
+                            v = FromTerms(vals, src)
+                        End If
+                        SetHyoka(ayumi, jd.JidoId, nenkan, s, k, v, uwagaki)
+                    Next
+                Next
+                If HyoteiAutoFlg Then SetHyoteiAuto(ayumi, jd.JidoId, nenkan, subjects)
+            Next
+            Save(ayumi)
+        End Sub
 
         ''' <summary>
         ''' The year's value from the terms' values (in term order): the last term's that has one, or

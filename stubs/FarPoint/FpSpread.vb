@@ -68,6 +68,7 @@ Namespace FarPoint.Win.Spread
 
 #Region "settings"
         Public Property BorderCollapse As BorderCollapse
+        Public Property BorderStyle As BorderStyle
         Public Property ColumnSplitBoxPolicy As SplitBoxPolicy
         Public Property RowSplitBoxPolicy As SplitBoxPolicy
         Public Property ScrollBarTrackPolicy As ScrollBarTrackPolicy

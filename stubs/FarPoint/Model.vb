@@ -426,6 +426,18 @@ Namespace FarPoint.Win.Spread
             End Get
         End Property
 
+        ''' <summary>A cell by its A1-style address, such as "E1".</summary>
+        Default Public ReadOnly Property Item(address As String) As Cell
+            Get
+                Dim m = System.Text.RegularExpressions.Regex.Match(address.ToUpperInvariant(), "^([A-Z]+)([0-9]+)$")
+                Dim column As Integer = 0
+                For Each ch As Char In m.Groups(1).Value
+                    column = column * 26 + (AscW(ch) - AscW("A"c) + 1)
+                Next
+                Return Item(CInt(m.Groups(2).Value) - 1, column - 1)
+            End Get
+        End Property
+
         Public Function [Get](row As Integer, column As Integer) As Cell
             Return Item(row, column)
         End Function

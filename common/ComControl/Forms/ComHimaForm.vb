@@ -20,13 +20,25 @@ Namespace ComControl
             青
         End Enum
 
+        ''' <summary>Which program the title band names.</summary>
+        Public Enum タイトル種類
+            校務支援システム
+        End Enum
+
+        ''' <summary>The program's database, as the screens reach it (Me.G_DB).</summary>
+        Protected ReadOnly Property G_DB As ComDB.clsDB
+            Get
+                Return ComDB.DBGlobal.G_DB
+            End Get
+        End Property
+
         ''' <summary>Height of the title band in pixels.</summary>
         Protected Const TITLE_HEIGHT As Integer = 57
 
         Private _title As String = String.Empty
         Private _subTitle As String = String.Empty
         Private _iconImage As タイトルアイコン = タイトルアイコン.Label
-        Private _menuNo As ComShare.CS.clsCst.メニューNO
+        Private _menuNoValue As ComShare.CS.clsCst.メニューNO
 
         ''' <summary>The screen number as a number, for the data classes that take it.</summary>
         Protected _MenuNo As Integer
@@ -74,10 +86,10 @@ Namespace ComControl
         ''' <summary>The screen number; the data classes the screen builds are told it.</summary>
         Public Property MenuNo As ComShare.CS.clsCst.メニューNO
             Get
-                Return _menuNo
+                Return _menuNoValue
             End Get
             Set(value As ComShare.CS.clsCst.メニューNO)
-                _menuNo = value
+                _menuNoValue = value
                 _MenuNo = CInt(value)
             End Set
         End Property

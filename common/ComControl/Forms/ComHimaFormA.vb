@@ -7,11 +7,6 @@ Namespace ComControl
     Public Class ComHimaFormA
         Inherits ComHimaForm
 
-        ''' <summary>Which program the title band names.</summary>
-        Public Enum タイトル種類
-            校務支援システム
-        End Enum
-
         Private _imageName As String = String.Empty
 
         Public Sub New()

@@ -20,9 +20,18 @@ Namespace ComControl
 
             Public Sub New()
                 DropDownStyle = ComboBoxStyle.DropDownList
-                DisplayMember = "Text"
-                Font = New Font("MS UI Gothic", 11.0F)
+                FormattingEnabled = True
                 Size = New Size(110, 23)
+            End Sub
+
+            ''' <summary>The text an entry shows.</summary>
+            Protected Overridable Function TextOf(ByVal item As Object) As String
+                Return If(item Is Nothing, String.Empty, item.ToString())
+            End Function
+
+            Protected Overrides Sub OnFormat(e As ListControlConvertEventArgs)
+                e.Value = TextOf(e.ListItem)
+                MyBase.OnFormat(e)
             End Sub
 
             Protected Overridable Function ValueOf(ByVal item As Object) As Object
@@ -77,9 +86,14 @@ Namespace ComControl
 
             Public Sub New()
                 MyBase.New()
-                DisplayMember = "SubjectNm"
                 Size = New Size(130, 23)
             End Sub
+
+            Protected Overrides Function TextOf(ByVal item As Object) As String
+                Dim s As ComSys.SY_SUBJECT = TryCast(item, ComSys.SY_SUBJECT)
+                If s IsNot Nothing Then Return s.SubjectNm
+                Return MyBase.TextOf(item)
+            End Function
 
             Public Property 外国語使用 As Boolean = True
 

@@ -291,6 +291,31 @@ Namespace ComControl
             ProcSearch(画面表示理由.再表示)
         End Sub
 
+        ''' <summary>Makes nen the screen's grade, as a choice in the grade combo does.</summary>
+        Protected Sub NenChanged(ByVal nen As Integer)
+            _Nen = nen
+            ComShare.GL.clsGlobal.G_Nen = nen
+        End Sub
+
+        ''' <summary>Applies the subject in G_SubjectCd, as a choice in the subject combo does.</summary>
+        Protected Sub ChangeSubject()
+            OnPostSubjectChanged()
+            ProcSearch(画面表示理由.再表示)
+        End Sub
+
+        ''' <summary>The screen's school-life items (those of C_TCN).</summary>
+        Protected ReadOnly Property L_TC_SEIKATSU_YOSU_SAVE As ComTeacher.LIST_TC_SEIKATSU_YOSU_SAVE
+            Get
+                Return C_TCN.L_TC_SEIKATSU_YOSU_SAVE
+            End Get
+        End Property
+
+        ''' <summary>Reads the screen's teacher data (C_TCN) again.</summary>
+        Protected Sub ProcNew(ByVal menuNo As Integer, ByVal db As ComDB.clsDB, ByVal sy As ComSys.SY, ByVal tc As ComTeacher.TC,
+                              ByVal teacherId As String, ByVal nen As Integer, ByVal blnAllNen As Boolean, ByVal blnKoumu As Boolean)
+            C_TCN.ProcNew(menuNo, db, sy, tc, teacherId, nen, blnAllNen, blnKoumu)
+        End Sub
+
         ''' <summary>The 戻る button (and the window's close box): True lets the screen close.</summary>
         Protected Overridable Function OnCloseButton() As Boolean
             Return True

@@ -109,6 +109,8 @@ Namespace ComControl
 
         ''' <summary>Puts the comment-list button at the point of the top row of pnlBase.</summary>
         Protected Sub MoveSyokenButton(ByVal location As Point)
+            ' The form's size is set by the base before this form's buttons exist.
+            If btnSyoken Is Nothing Then Return
             btnSyoken.Location = location
             btnSyoken.BringToFront()
         End Sub
