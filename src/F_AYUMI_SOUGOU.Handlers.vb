@@ -116,7 +116,7 @@ Partial Public Class F_AYUMI_SOUGOU
             ' Term headings of the school's term system; a term the system lacks stays blank.
             Dim gakiNm() As String = {String.Empty, String.Empty, String.Empty}
             For Each g As ComSys.SY_GAKI In G_SY.L_SY_GAKI.FindList(G_TC.D_TC_INFO.Gakisei)
-                If g.Gaki >= 1 AndAlso g.Gaki <= 3 Then gakiNm(g.Gaki - 1) = g.NmGakiOmit1
+                If g.Gaki >= 1 AndAlso g.Gaki <= 3 Then gakiNm(g.Gaki - 1) = g.NmGaki
             Next
 
             FpSpread2_Sheet1.ColumnCount = COL_GyojiM9 + 1
