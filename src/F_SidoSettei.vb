@@ -776,6 +776,7 @@ Public Class F_SidoSettei
         L_TC_PRINT_DEFAULT.S18 = txtHyotei3.Text
         L_TC_PRINT_DEFAULT.S19 = txtHyotei2.Text
         L_TC_PRINT_DEFAULT.S20 = txtHyotei1.Text
+        G_TC.L_TC_PRINT_DEFAULT.SetData(L_TC_PRINT_DEFAULT)
 
         Return L_TC_PRINT_DEFAULT
     End Function

@@ -103,8 +103,8 @@ Namespace ComControl
 #End Region
 
 #Region "データ"
-        ''' <summary>True while the screen is loading or refilling itself; the screens' handlers skip their work then.</summary>
-        Protected _LoadFlag As Boolean
+        ''' <summary>True while the screen is built, loading or refilling itself; the screens' handlers skip their work then.</summary>
+        Protected _LoadFlag As Boolean = True
         ''' <summary>The grade chosen in cmbNen.</summary>
         Protected _Nen As Integer
 
@@ -380,7 +380,7 @@ Namespace ComControl
                 If 教科コンボ使用 Then
                     cmbSubject.Visible = True
                     cmbSubject.Initialize(ComDB.DBGlobal.G_TC)
-                    If cmbSubject.SelectedIndex >= 0 Then ComShare.GL.clsGlobal.G_SubjectCd = CInt(cmbSubject.SelectedValue)
+                    If cmbSubject.SelectedIndex >= 0 Then ComShare.GL.clsGlobal.G_SubjectCd = RealSubjectCd(cmbSubject.SelectedValue)
                 End If
                 ReadData(True)
                 OnPostClassDataReload()
@@ -533,6 +533,8 @@ Namespace ComControl
             AllClearUndoRedo()
             apply()
             post()
+            ' A post hook may leave the combo's foreign-language value in G_SubjectCd.
+            ComShare.GL.clsGlobal.G_SubjectCd = RealSubjectCd(ComShare.GL.clsGlobal.G_SubjectCd)
             ProcSearch(画面表示理由.再表示)
             RememberSelections()
         End Sub
@@ -581,8 +583,14 @@ Namespace ComControl
 
         Private Sub cmbSubject_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbSubject.SelectedIndexChanged
             ComboChanged(cmbSubject, _prevSubject, AddressOf OnPreSubjectChanged,
-                         Sub() ComShare.GL.clsGlobal.G_SubjectCd = CInt(cmbSubject.SelectedValue), AddressOf OnPostSubjectChanged)
+                         Sub() ComShare.GL.clsGlobal.G_SubjectCd = RealSubjectCd(cmbSubject.SelectedValue), AddressOf OnPostSubjectChanged)
         End Sub
+
+        ''' <summary>The subject code the data is kept under: the combo's foreign-language value stands for the foreign language.</summary>
+        Private Function RealSubjectCd(ByVal value As Object) As Integer
+            If CInt(value) = cmbSubject.外国語教科変換コード Then Return CInt(ComShare.CS.InputCharTypeExtend.ToID(ComShare.CS.clsCst.教科コード._外国語))
+            Return CInt(value)
+        End Function
 #End Region
 
 #Region "ボタン"
