@@ -192,6 +192,10 @@ Public Class 連携データ出力
         ' number and name.
         For Each jd_base In CL.L_JD_BASE.FindList(clsGlobal.G_ClassId)
 
+            If blnTenFlg AndAlso jd_base.TenFlg = 1 Then
+                Continue For
+            End If
+
             xls.SetValue(r, 1, jd_base.RenkeiNo)                      '連携№
             xls.SetValue(r, 2, jd_base.MeiboNo)                     '名票番号
             xls.SetValue(r, 3, jd_base.Name)        '児童氏名

@@ -77,9 +77,18 @@ Namespace PRJ_JidouKatsudo
 
         Protected Overrides Sub ProcSearch(ByVal Reason As ComControl.ComHimaFormB.画面表示理由, ByVal ParamArray params() As Object)
             Dim names As ComTeacher.TC_PRINT_DEFAULT = ComDB.DBGlobal.G_TC.L_TC_PRINT_DEFAULT.FindData("F_PrintSetteiKodo")
+            If String.IsNullOrEmpty(names.TeacherId) Then
+                ' The standard names go into the teacher's list, as the program's other readers of
+                ' the row do, so the exports started from here head their columns with them too.
+                names.TeacherId = ComShare.GL.clsGlobal.G_TeacherId
+                names.Title = "F_PrintSetteiKodo"
+                For i As Integer = 1 To KODO_COUNT
+                    names.Value(i) = DefaultNames(i - 1)
+                Next
+                ComDB.DBGlobal.G_TC.L_TC_PRINT_DEFAULT.LIST.Add(names)
+            End If
             For i As Integer = 1 To KODO_COUNT
-                Dim nm As String = If(String.IsNullOrEmpty(names.TeacherId), DefaultNames(i - 1), names.Value(i))
-                grdKodo.Columns(COL_KODO + i - 1).HeaderText = nm
+                grdKodo.Columns(COL_KODO + i - 1).HeaderText = names.Value(i)
             Next
             grdKodo.Rows.Clear()
             If C_CL Is Nothing Then Exit Sub
