@@ -27,14 +27,14 @@ Namespace ComShare
         End Function
 
         ''' <summary>
-        ''' A number for display: empty text for Nothing, DBNull, empty text and 0 (the value a
+        ''' A number for display: empty text for Nothing, DBNull, empty text, 0 and -1 (the values a
         ''' record holds when nothing was entered), otherwise the value as text.
         ''' </summary>
         Public Function gfncEmptyCnvInt(ByVal value As Object) As String
             If value Is Nothing OrElse IsDBNull(value) Then Return String.Empty
             Dim s As String = value.ToString().Trim()
             If s.Length = 0 Then Return String.Empty
-            If IsNumeric(s) AndAlso CDbl(s) = 0 Then Return String.Empty
+            If IsNumeric(s) AndAlso (CDbl(s) = 0 OrElse CDbl(s) = -1) Then Return String.Empty
             Return s
         End Function
 

@@ -554,10 +554,9 @@ Namespace FarPoint.Win.Spread
                     sf.LineAlignment = If(v = CellVerticalAlignment.Top, StringAlignment.Near, If(v = CellVerticalAlignment.Bottom, StringAlignment.Far, StringAlignment.Center))
                     If tct Is Nothing OrElse Not (tct.WordWrap OrElse tct.Multiline) Then sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
                     If tct IsNot Nothing AndAlso tct.TextOrientation = FarPoint.Win.TextOrientation.TextTopDownRTL Then
-                        sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.DirectionVertical
-                        Dim t As StringAlignment = sf.Alignment
-                        sf.Alignment = sf.LineAlignment
-                        sf.LineAlignment = If(t = StringAlignment.Near, StringAlignment.Far, If(t = StringAlignment.Far, StringAlignment.Near, t))
+                        ' Upright characters one under another (Mono's vertical string format draws them out of place).
+                        text = String.Join(vbLf, text.Replace(vbCr, "").Replace(vbLf, "").Select(Function(ch) ch.ToString()))
+                        sf.FormatFlags = sf.FormatFlags And Not StringFormatFlags.NoWrap
                     End If
                     sf.Trimming = StringTrimming.None
                     Dim fore As Color = If(cell.ForeColor.IsEmpty, If(header, SystemColors.ControlText, ForeColor), cell.ForeColor)

@@ -155,9 +155,9 @@ Namespace ComShare.CS
             観点 = 2
         End Enum
 
-        ''' <summary>Columns of the grade grid shared by both layouts.</summary>
+        ''' <summary>Columns of the grade grid shared by both layouts: the third title column (the viewpoint names at the left, the term letters with the viewpoints on top).</summary>
         Public Enum 般用列No
-            素点 = 1
+            素点 = 2
         End Enum
 
         ''' <summary>
