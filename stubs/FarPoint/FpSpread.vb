@@ -199,7 +199,7 @@ Namespace FarPoint.Win.Spread
                 SetEditorText(_editOriginal)
                 _syncingEditor = False
             End If
-            If r1 < 0 Then UpdateScrollBars()
+            If r1 < 0 Then UpdateScrollBars() : PlaceEditor()
             Invalidate()
         End Sub
 
