@@ -312,23 +312,23 @@ Partial Public Class F_KoumuAyumiL
 									Select Case SubjectData.SubjectCd
 										Case 教科コード.国語.ToID
 											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S01
-										Case 教科コード.書写.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S02
 										Case 教科コード.社会.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S03
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S02
 										Case 教科コード.算数.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S04
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S03
 										Case 教科コード.理科.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S05
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S04
 										Case 教科コード.生活.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S06
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S05
 										Case 教科コード.音楽.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S07
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S06
 										Case 教科コード.図画工作.ToID
-											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S08
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S07
 										Case 教科コード.家庭.ToID
+											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S08
+										Case 教科コード.体育.ToID
 											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S09
-										Case 教科コード.学活.ToID
+										Case 教科コード.外国語.ToID
 											FpSpreadGak.ActiveSheet.Cells(HyoteiKantenRow, COL_Title1).Value = SY_TC_PRINT_DEFAULT.S10
 									End Select
 								End If
@@ -651,23 +651,23 @@ Partial Public Class F_KoumuAyumiL
 									Select Case SubjectData.SubjectCd
 										Case 教科コード.国語.ToID
 											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S01
-										Case 教科コード.書写.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S02
 										Case 教科コード.社会.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S03
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S02
 										Case 教科コード.算数.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S04
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S03
 										Case 教科コード.理科.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S05
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S04
 										Case 教科コード.生活.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S06
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S05
 										Case 教科コード.音楽.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S07
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S06
 										Case 教科コード.図画工作.ToID
-											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S08
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S07
 										Case 教科コード.家庭.ToID
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S08
+										Case 教科コード.体育.ToID
 											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S09
-										Case 教科コード.学活.ToID
+										Case 教科コード.外国語.ToID
 											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SY_TC_PRINT_DEFAULT.S10
 									End Select
 								End If
