@@ -1121,6 +1121,12 @@ Namespace FarPoint.Win.Spread
 #End Region
 
 #Region "mouse and focus"
+        ''' <summary>Focus leaving the grid (e.g. for a button) ends the edit and keeps the typed text.</summary>
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            StopEdit(True)
+            MyBase.OnLeave(e)
+        End Sub
+
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             If Not Focused AndAlso _editor Is Nothing Then Focus()
