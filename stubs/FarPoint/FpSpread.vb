@@ -1173,12 +1173,6 @@ Namespace FarPoint.Win.Spread
             If EditModePermanent AndAlso _editor Is Nothing AndAlso Not _stopping Then StartEdit(Nothing)
             Invalidate()
         End Sub
-
-        ''' <summary>Focus leaving the grid (to a button, say) ends the edit and keeps what was typed.</summary>
-        Protected Overrides Sub OnLeave(e As EventArgs)
-            StopEdit(True)
-            MyBase.OnLeave(e)
-        End Sub
 #End Region
 
 #Region "printing"
