@@ -68,6 +68,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlRight.Controls.Add(Me.btnKatsuEdit)
         Me.pnlRight.Controls.Add(Me.btnPasteNote)
         Me.pnlRight.Controls.Add(Me.btnExcelRW)
+        Me.pnlRight.Controls.Add(Me.btnWordChanged)
         '
         'pnlFill
         '
@@ -524,20 +525,19 @@ Partial Class F_AYUMI_SOUGOU
         'btnWordChanged
         '
         Me.btnWordChanged.BackColor = System.Drawing.Color.Transparent
-        Me.btnWordChanged.Caption = "検索・置換"
+        Me.btnWordChanged.Caption = "語尾変換"
         Me.btnWordChanged.ForeColor = System.Drawing.Color.White
         Me.btnWordChanged.ImageName = "B_blue"
-        Me.btnWordChanged.Location = New System.Drawing.Point(1023, 68)
+        Me.btnWordChanged.Location = New System.Drawing.Point(14, 398)
         Me.btnWordChanged.Name = "btnWordChanged"
-        Me.btnWordChanged.Size = New System.Drawing.Size(102, 33)
-        Me.btnWordChanged.TabIndex = 3
+        Me.btnWordChanged.Size = New System.Drawing.Size(185, 33)
+        Me.btnWordChanged.TabIndex = 6
         '
         'F_AYUMI_SOUGOU
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1140, 689)
-        Me.Controls.Add(Me.btnWordChanged)
         Me.MaximizeBox = False
         Me.Name = "F_AYUMI_SOUGOU"
         Me.Tag = ""
@@ -550,7 +550,6 @@ Partial Class F_AYUMI_SOUGOU
         Me.所見一覧出力ボタン = True
         Me.教科コンボ使用 = False
         Me.教科フレーム = ComControl.ComHimaFormB.教科フレーム種類.総合所見
-        Me.Controls.SetChildIndex(Me.btnWordChanged, 0)
         Me.pnlInput.ResumeLayout(False)
         Me.pnlInput.PerformLayout()
         Me.pnlDisp.ResumeLayout(False)

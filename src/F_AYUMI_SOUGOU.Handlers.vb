@@ -843,12 +843,12 @@ Partial Public Class F_AYUMI_SOUGOU
         End Using
     End Sub
 
-    ''' <summary>Excel take-out and read-back of the class's D_JIDO_INFO (where this screen keeps its data); the screen is saved first and shown again after a read-back.</summary>
+    ''' <summary>Excel take-out and read-back of the shown term's (or the year's) activities, notes and comment (D_JIDO_INFO); the screen is saved first and shown again after a read-back.</summary>
     Private Sub btnExcelRW_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnExcelRW.Click
         If Not ProcExecute() Then Exit Sub
 
         Using rwSelect As New PRJ_ExcelReadWrite.F_ReadWriteSelect
-            rwSelect.P_Kubun = PRJ_ExcelReadWrite.F_ReadWriteSelect.Enumデータ区分.教務指導要録
+            rwSelect.P_Kubun = PRJ_ExcelReadWrite.F_ReadWriteSelect.Enumデータ区分.特別活動
             rwSelect.P_TCN = C_TCN
             rwSelect.P_CL = C_CL
             rwSelect.P_Gaki = G_Gaki

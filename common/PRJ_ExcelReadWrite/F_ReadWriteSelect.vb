@@ -30,6 +30,8 @@ Namespace PRJ_ExcelReadWrite
             校務支援_活動評価通知表
             ''' <summary>The school-life ratings (D_AYUMI_SEIKATSU).</summary>
             生活のようす
+            ''' <summary>The special activities (D_JIDO_INFO): the term's choices, notes and overall comment, or the year's notes (term 9).</summary>
+            特別活動
         End Enum
 
         Public Property P_Kubun As Enumデータ区分
@@ -61,6 +63,10 @@ Namespace PRJ_ExcelReadWrite
             {"Syoken", "総合所見及び指導上参考となる諸事項"}, {"TSyoken", "活動のようす"}, {"SGnaiyo", "総合的な学習の時間（学習活動）"},
             {"SKanten", "総合的な学習の時間（観点）"}, {"SHyouka", "総合的な学習の時間（評価）"}, {"GKatsudo", "外国語活動（活動）"},
             {"GKanten", "外国語活動（観点）"}, {"GHyouka", "外国語活動（評価）"}, {"GSyoken", "外国語活動（所見）"}, {"DotokuSyoken", "道徳"}}
+        ''' <summary>The special activities: a choice (its stored short name) and a note each, and the overall comment.</summary>
+        Private Shared ReadOnly TokukatsuFields As String(,) = {
+            {"Gkatsu", "学級活動（活動）"}, {"GkatsuM", "学級活動（記録）"}, {"Jkatsu", "児童会活動（活動）"}, {"JkatsuM", "児童会活動（記録）"},
+            {"Ckatsu", "クラブ活動（活動）"}, {"CkatsuM", "クラブ活動（記録）"}, {"Gyoji", "学校行事（活動）"}, {"GyojiM", "学校行事（記録）"}, {"TSyoken", "総合所見"}}
 
         ''' <summary>A data column of the workbook: its key (kind:subject:viewpoint, kind:field ...) and heading.</summary>
         Private Class 列
@@ -101,6 +107,7 @@ Namespace PRJ_ExcelReadWrite
                 Case Enumデータ区分.教務指導要録 : Return "指導要録の所見"
                 Case Enumデータ区分.校務支援_活動評価 : Return "指導要録の評価・評定"
                 Case Enumデータ区分.校務支援_活動評価通知表 : Return "通知表の評価・評定"
+                Case Enumデータ区分.特別活動 : Return "特別活動の記録"
                 Case Else : Return "生活のようす"
             End Select
         End Function
@@ -158,6 +165,12 @@ Namespace PRJ_ExcelReadWrite
                     For i As Integer = 0 To JidoInfoFields.GetLength(0) - 1
                         l.Add(New 列 With {.Key = "F:" & JidoInfoFields(i, 0), .Caption = JidoInfoFields(i, 1)})
                     Next
+                Case Enumデータ区分.特別活動
+                    ' The year (term 9) keeps the notes alone.
+                    For i As Integer = 0 To TokukatsuFields.GetLength(0) - 1
+                        If P_Gaki = 9 AndAlso Not TokukatsuFields(i, 0).EndsWith("M") Then Continue For
+                        l.Add(New 列 With {.Key = "F:" & TokukatsuFields(i, 0), .Caption = TokukatsuFields(i, 1)})
+                    Next
                 Case Enumデータ区分.校務支援_活動評価通知表
                     Dim yosu As ComTeacher.LIST_TC_GAKUSYU_YOSU_SAVE = P_TCN.L_TC_GAKUSYU_YOSU_KOUMU
                     For Each s As Integer In yosu.GetYukoSubjects(P_Gaki)
@@ -190,7 +203,7 @@ Namespace PRJ_ExcelReadWrite
             Select Case P_Kubun
                 Case Enumデータ区分.教務通知表
                     Return CStr(GetType(ComClass.JD_AYUMI_JIDO).GetProperty(p(1)).GetValue(P_CL.L_JD_AYUMI_JIDO.FindData(jidoId, P_Gaki)))
-                Case Enumデータ区分.教務指導要録
+                Case Enumデータ区分.教務指導要録, Enumデータ区分.特別活動
                     Return CStr(GetType(ComClass.JD_INFO).GetProperty(p(1)).GetValue(P_CL.L_JD_INFO.FindData(P_Gaki, jidoId)))
                 Case Enumデータ区分.校務支援_活動評価通知表
                     If p(0) = "H" Then Return P_CL.L_JD_AYUMI_HYOKA.FindData(jidoId, P_Gaki, CInt(p(1)), CInt(p(2))).Hyoka
@@ -221,7 +234,7 @@ Namespace PRJ_ExcelReadWrite
                     r.JidoId = jidoId
                     r.Gaki = P_Gaki
                     P_CL.L_JD_AYUMI_JIDO.SetData(r)
-                Case Enumデータ区分.教務指導要録
+                Case Enumデータ区分.教務指導要録, Enumデータ区分.特別活動
                     Dim r As ComClass.JD_INFO = P_CL.L_JD_INFO.FindData(P_Gaki, jidoId)
                     If Not SetText(r, p(1), value) Then Return False
                     r.JidoId = jidoId
@@ -436,7 +449,7 @@ Namespace PRJ_ExcelReadWrite
                                 db.Execute("INSERT OR REPLACE INTO D_AYUMI_JIDO (" & cols & ") VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
                                            x.JidoId, x.Gaki, x.Syoken, x.DotokuSyoken, x.Sougou, x.GSyoken, x.LSyoken, x.LKanten, x.LHyouka, x.SKanten, x.SHyouka, x.Language)
                             Next
-                        Case Enumデータ区分.教務指導要録
+                        Case Enumデータ区分.教務指導要録, Enumデータ区分.特別活動
                             P_CL.L_JD_INFO.updateD_JIDO_INFO()
                         Case Enumデータ区分.校務支援_活動評価通知表
                             P_CL.L_JD_AYUMI_HYOKA.updateD_AYUMI_HYOKA()

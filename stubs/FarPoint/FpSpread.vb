@@ -191,6 +191,8 @@ Namespace FarPoint.Win.Spread
 
         Friend Sub SheetChanged(sheet As SheetView, store As CellStore, r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
             If _sheets.Count = 0 OrElse sheet IsNot ActiveSheet Then Return
+            ' Rows or columns laid anew: an editor whose cell went away closes unsaved (its items or text are stale).
+            If _editor IsNot Nothing AndAlso r1 < 0 AndAlso (_editRow >= sheet.RowCount OrElse _editCol >= sheet.ColumnCount) Then StopEdit(False)
             If _editor IsNot Nothing AndAlso Not _syncingEditor AndAlso store Is sheet.Store AndAlso r1 >= 0 AndAlso
                _editRow >= r1 AndAlso _editRow <= r2 AndAlso _editCol >= c1 AndAlso _editCol <= c2 Then
                 ' The program wrote into the cell being edited: the editor shows the new value.

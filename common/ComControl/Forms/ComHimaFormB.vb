@@ -371,6 +371,10 @@ Namespace ComControl
 
         Private Sub LoadScreen()
             LayoutPanels()
+            ' The screens' own buttons added to pnlBase by their designers go in front of the frame.
+            For Each p As ComHimaPicture In Frame()
+                p.SendToBack()
+            Next
             _LoadFlag = True
             Try
                 PreInitialDataClass()
