@@ -349,7 +349,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlInput.Location = New System.Drawing.Point(0, 0)
         Me.pnlInput.Name = "pnlInput"
         Me.pnlInput.Padding = New System.Windows.Forms.Padding(10)
-        Me.pnlInput.Size = New System.Drawing.Size(212, 84)
+        Me.pnlInput.Size = New System.Drawing.Size(200, 84)
         Me.pnlInput.TabIndex = 0
         Me.pnlInput.Title = "年間表示の切替"
         '
@@ -408,7 +408,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlDisp.Location = New System.Drawing.Point(0, 95)
         Me.pnlDisp.Name = "pnlDisp"
         Me.pnlDisp.Padding = New System.Windows.Forms.Padding(10)
-        Me.pnlDisp.Size = New System.Drawing.Size(212, 84)
+        Me.pnlDisp.Size = New System.Drawing.Size(200, 84)
         Me.pnlDisp.TabIndex = 1
         Me.pnlDisp.Title = "表示モード"
         '
@@ -445,7 +445,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlFontControlMeya.Location = New System.Drawing.Point(0, 190)
         Me.pnlFontControlMeya.Name = "pnlFontControlMeya"
         Me.pnlFontControlMeya.Padding = New System.Windows.Forms.Padding(10)
-        Me.pnlFontControlMeya.Size = New System.Drawing.Size(212, 65)
+        Me.pnlFontControlMeya.Size = New System.Drawing.Size(200, 65)
         Me.pnlFontControlMeya.TabIndex = 2
         Me.pnlFontControlMeya.Title = "入力した文字数"
         '

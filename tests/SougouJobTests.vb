@@ -22,6 +22,7 @@ Public Class SougouJobTests
             db.RunScript(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "SampleData", "sample.sql"), Text.Encoding.UTF8))
             db.RunScript("INSERT INTO M_KOMOKU (TeacherId, KomokuKbn, Sort, KomokuNm, KomokuRk) VALUES ('101', 1, 1, '学級委員', '委員'), ('101', 3, 1, '科学クラブ', '科学');" &
                          "INSERT INTO D_JIDO_INFO (JidoId, Gaki, Gkatsu, GkatsuM, TSyoken) VALUES ('" & JIDO & "', 2, '委員', '朝の会の司会をした。', '明るく過ごした。');" &
+                         "INSERT INTO D_MIMAMORI (JidoId, KirokuDate, Comment, TeacherId) VALUES ('" & JIDO & "', '2026/06/01', '落とし物を届けた。', '101');" &
                          "INSERT INTO M_PRINT_DEFAULT (TeacherId, Title, S01, S02, S03) VALUES ('101', 'Kenin', '2', '校長', '担任');")
             ComDB.DBGlobal.Login(db, "101")
             ComShare.GL.clsGlobal.G_Nendo = ComDB.DBGlobal.G_TC.Nendo
@@ -119,6 +120,53 @@ Public Class SougouJobTests
             Dim texts As List(Of String) = DirectCast(sh.CreateDrawingPatriarch(), XSSFDrawing).GetShapes().OfType(Of XSSFSimpleShape)().Select(Function(s) s.Text).ToList()
             Assert.Contains("校長", texts)
             Assert.Contains("担任", texts)
+        End Using
+    End Sub
+
+    Private Shared Sub Click(ByVal f As F_AYUMI_SOUGOU, ByVal button As String)
+        Using t As Timer = Answer(String.Empty)
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Member(f, button), {EventArgs.Empty})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PastedNoteIsAppendedToTheCommentAndEndingsChange()
+        NewDatabase()
+        Dim f As F_AYUMI_SOUGOU = Open()
+        Try
+            DirectCast(Member(f, "FpSpread1"), ComSpread.ComSpread).ActiveSheet.SetActiveCell(ROW, 3)
+            Click(f, "btnPasteNote")
+            Assert.Equal("明るく過ごした。" & vbCrLf & "落とし物を届けた。", DirectCast(Member(f, "FpSpread3"), ComSpread.ComSpread).ActiveSheet.Cells(ROW, 2).Text)
+            Click(f, "btnWordChanged")
+            Assert.Equal("朝の会の司会をしました。", DirectCast(Member(f, "FpSpread1"), ComSpread.ComSpread).ActiveSheet.Cells(ROW, 3).Text)
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PrintWritesThePageWithTheStampBoxes()
+        NewDatabase()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "sougouprint_" & Guid.NewGuid().ToString("N"))
+        FarPoint.Win.Spread.FpSpread.PrintOutputFolder = folder
+        Dim f As F_AYUMI_SOUGOU = Open()
+        Try
+            Click(f, "btnPrintIchiran")
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+        Dim page As String = IO.Directory.GetFiles(folder, "*_p1.png").Single()
+        Using bmp As New System.Drawing.Bitmap(page)
+            ' The stamp boxes' frame is drawn in black at the top right of the first page.
+            Dim dark As Integer = 0
+            For x As Integer = bmp.Width * 3 \ 4 To bmp.Width - 1
+                For y As Integer = 0 To 80
+                    If bmp.GetPixel(x, y).GetBrightness() < 0.3 Then dark += 1
+                Next
+            Next
+            Assert.True(dark > 50)
         End Using
     End Sub
 
