@@ -68,6 +68,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlRight.Controls.Add(Me.btnKatsuEdit)
         Me.pnlRight.Controls.Add(Me.btnPasteNote)
         Me.pnlRight.Controls.Add(Me.btnExcelRW)
+        Me.pnlRight.Controls.Add(Me.btnWordChanged)
         '
         'pnlFill
         '
@@ -348,7 +349,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlInput.Location = New System.Drawing.Point(0, 0)
         Me.pnlInput.Name = "pnlInput"
         Me.pnlInput.Padding = New System.Windows.Forms.Padding(10)
-        Me.pnlInput.Size = New System.Drawing.Size(212, 84)
+        Me.pnlInput.Size = New System.Drawing.Size(200, 84)
         Me.pnlInput.TabIndex = 0
         Me.pnlInput.Title = "年間表示の切替"
         '
@@ -407,7 +408,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlDisp.Location = New System.Drawing.Point(0, 95)
         Me.pnlDisp.Name = "pnlDisp"
         Me.pnlDisp.Padding = New System.Windows.Forms.Padding(10)
-        Me.pnlDisp.Size = New System.Drawing.Size(212, 84)
+        Me.pnlDisp.Size = New System.Drawing.Size(200, 84)
         Me.pnlDisp.TabIndex = 1
         Me.pnlDisp.Title = "表示モード"
         '
@@ -444,7 +445,7 @@ Partial Class F_AYUMI_SOUGOU
         Me.pnlFontControlMeya.Location = New System.Drawing.Point(0, 190)
         Me.pnlFontControlMeya.Name = "pnlFontControlMeya"
         Me.pnlFontControlMeya.Padding = New System.Windows.Forms.Padding(10)
-        Me.pnlFontControlMeya.Size = New System.Drawing.Size(212, 65)
+        Me.pnlFontControlMeya.Size = New System.Drawing.Size(200, 65)
         Me.pnlFontControlMeya.TabIndex = 2
         Me.pnlFontControlMeya.Title = "入力した文字数"
         '
@@ -524,20 +525,19 @@ Partial Class F_AYUMI_SOUGOU
         'btnWordChanged
         '
         Me.btnWordChanged.BackColor = System.Drawing.Color.Transparent
-        Me.btnWordChanged.Caption = "検索・置換"
+        Me.btnWordChanged.Caption = "語尾変換"
         Me.btnWordChanged.ForeColor = System.Drawing.Color.White
         Me.btnWordChanged.ImageName = "B_blue"
-        Me.btnWordChanged.Location = New System.Drawing.Point(1023, 68)
+        Me.btnWordChanged.Location = New System.Drawing.Point(14, 398)
         Me.btnWordChanged.Name = "btnWordChanged"
-        Me.btnWordChanged.Size = New System.Drawing.Size(102, 33)
-        Me.btnWordChanged.TabIndex = 3
+        Me.btnWordChanged.Size = New System.Drawing.Size(185, 33)
+        Me.btnWordChanged.TabIndex = 6
         '
         'F_AYUMI_SOUGOU
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1140, 689)
-        Me.Controls.Add(Me.btnWordChanged)
         Me.MaximizeBox = False
         Me.Name = "F_AYUMI_SOUGOU"
         Me.Tag = ""
@@ -550,7 +550,6 @@ Partial Class F_AYUMI_SOUGOU
         Me.所見一覧出力ボタン = True
         Me.教科コンボ使用 = False
         Me.教科フレーム = ComControl.ComHimaFormB.教科フレーム種類.総合所見
-        Me.Controls.SetChildIndex(Me.btnWordChanged, 0)
         Me.pnlInput.ResumeLayout(False)
         Me.pnlInput.PerformLayout()
         Me.pnlDisp.ResumeLayout(False)
