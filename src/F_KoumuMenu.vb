@@ -261,8 +261,13 @@ Public Class F_KoumuMenu
 
     End Sub
 
+    Private _Shown As Boolean = False
+
     Protected Overrides Sub OnShown(ByVal e As System.EventArgs)
         MyBase.OnShown(e)
+        ' Mono raises Shown again for the Me.Show() calls below, made while this runs; .NET raises it once.
+        If _Shown Then Exit Sub
+        _Shown = True
 
         Text = "ひまわり先生" & G_Nendo.ToString & " - " & DBGlobal.G_TC.D_TC_INFO.TeacherNm & "先生"
         ShowRenkiTejun()

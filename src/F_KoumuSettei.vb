@@ -874,7 +874,7 @@ Public Class F_KoumuSettei
             Me.lblEdit.Text = String.Format(c_文言3, C_C42)
 
             Dim strTemp As String = String.Empty
-            strTemp &= String.Format("{0}", C_文言4)
+            strTemp &= String.Format(C_文言4, C_C41)
             strTemp &= "　生徒管理コードを出力します。" & vbCrLf
             strTemp &= vbCrLf
             strTemp &= "②児童名と生徒管理コードをそれぞれコピーし、" & vbCrLf

@@ -15,14 +15,15 @@ Public Class ControlsTests
     End Class
 
     <Fact>
-    Public Sub CheckButtonTogglesBeforeItsClickHandlersRun()
-        ' The menu's tab buttons read Checked in their Click handler to pick the layout.
+    Public Sub CheckButtonIsCheckedBeforeItsClickHandlersRun()
+        ' The menu's tab buttons read Checked in their Click handler to pick the layout; a second
+        ' click on the shown tab keeps it (unchecked, the menu would show the 設定 items).
         Dim btn As New 押せるボタン With {.CheckButton = True}
         Dim seen As New List(Of Boolean)
         AddHandler btn.Click, Sub(s, e) seen.Add(btn.Checked)
         btn.押す()
         btn.押す()
-        Assert.Equal(New Boolean() {True, False}, seen.ToArray())
+        Assert.Equal(New Boolean() {True, True}, seen.ToArray())
 
         Dim plain As New 押せるボタン
         plain.押す()

@@ -912,7 +912,7 @@ Namespace FarPoint.Win.Spread
             f.Put(New Keystroke(Keys.Space, Keys.None), SpreadActions.None)
             f.Put(New Keystroke(Keys.C, Keys.Control), SpreadActions.ClipboardCopy)
             f.Put(New Keystroke(Keys.X, Keys.Control), SpreadActions.ClipboardCut)
-            f.Put(New Keystroke(Keys.V, Keys.Control), SpreadActions.ClipboardPasteAll)
+            both(Keys.V, Keys.Control, SpreadActions.ClipboardPasteAll)
             f.Put(New Keystroke(Keys.Z, Keys.Control), SpreadActions.Undo)
             f.Put(New Keystroke(Keys.Y, Keys.Control), SpreadActions.Redo)
             _defaultMaps(InputMapMode.WhenFocused) = f

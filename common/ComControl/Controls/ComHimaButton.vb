@@ -3,7 +3,7 @@ Namespace ComControl
     ''' <summary>
     ''' The program's picture button. Its art is named by ImageName; the art is not to be had, so a
     ''' plain placeholder is drawn in its place (coloured after the name where the name tells a
-    ''' colour) and the Caption is drawn on it. A CheckButton toggles Checked on each click.
+    ''' colour) and the Caption is drawn on it. A CheckButton is checked by a click.
     ''' </summary>
     Public Class ComHimaButton
         Inherits UserControl
@@ -77,7 +77,7 @@ Namespace ComControl
         ''' <summary>Height of the art; 0 lets it fill the button.</summary>
         Public Property ImageHeight As Integer
 
-        ''' <summary>True makes the button a toggle: each click flips Checked.</summary>
+        ''' <summary>True makes the button one of a group of tabs: a click checks it (a checked one stays checked).</summary>
         Public Property CheckButton As Boolean
 
         Public Property Checked As Boolean
@@ -95,8 +95,8 @@ Namespace ComControl
         Public Property MoveType As 遷移タイプ = 遷移タイプ.Normal
 
         Protected Overrides Sub OnClick(e As EventArgs)
-            ' The toggle comes first, so the Click handlers see the new state.
-            If CheckButton Then Checked = Not Checked
+            ' Checked comes first, so the Click handlers see the new state.
+            If CheckButton Then Checked = True
             MyBase.OnClick(e)
         End Sub
 
