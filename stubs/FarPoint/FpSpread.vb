@@ -913,7 +913,7 @@ Namespace FarPoint.Win.Spread
             f.Put(New Keystroke(Keys.Space, Keys.None), SpreadActions.None)
             f.Put(New Keystroke(Keys.C, Keys.Control), SpreadActions.ClipboardCopy)
             f.Put(New Keystroke(Keys.X, Keys.Control), SpreadActions.ClipboardCut)
-            f.Put(New Keystroke(Keys.V, Keys.Control), SpreadActions.ClipboardPasteAll)
+            both(Keys.V, Keys.Control, SpreadActions.ClipboardPasteAll)
             f.Put(New Keystroke(Keys.Z, Keys.Control), SpreadActions.Undo)
             f.Put(New Keystroke(Keys.Y, Keys.Control), SpreadActions.Redo)
             _defaultMaps(InputMapMode.WhenFocused) = f
@@ -1174,6 +1174,12 @@ Namespace FarPoint.Win.Spread
             MyBase.OnGotFocus(e)
             If EditModePermanent AndAlso _editor Is Nothing AndAlso Not _stopping Then StartEdit(Nothing)
             Invalidate()
+        End Sub
+
+        ''' <summary>Focus going to a control outside the grid ends the editing with the typed text kept.</summary>
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            StopEdit(True)
+            MyBase.OnLeave(e)
         End Sub
 #End Region
 
