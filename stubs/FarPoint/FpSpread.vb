@@ -1175,12 +1175,6 @@ Namespace FarPoint.Win.Spread
             If EditModePermanent AndAlso _editor Is Nothing AndAlso Not _stopping Then StartEdit(Nothing)
             Invalidate()
         End Sub
-
-        ''' <summary>Focus going to a control outside the grid ends the editing with the typed text kept.</summary>
-        Protected Overrides Sub OnLeave(e As EventArgs)
-            StopEdit(True)
-            MyBase.OnLeave(e)
-        End Sub
 #End Region
 
 #Region "printing"
