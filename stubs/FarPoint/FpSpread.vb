@@ -1231,8 +1231,9 @@ Namespace FarPoint.Win.Spread
                             g.Clear(Color.White)
                             OnPrintBackground(New PrintBackgroundEventArgs(g, pageNo, New Rectangle(Point.Empty, page)))
                             Using f As New Font(Font.FontFamily, 9)
-                                g.DrawString(s.PrintInfo.Header, f, Brushes.Black, PrintMargin, PrintMargin)
-                                g.DrawString(s.PrintInfo.Footer & "  " & pageNo, f, Brushes.Black, PrintMargin, page.Height - PrintMargin - 20)
+                                Dim pages As Integer = colStarts.Count * rowStarts.Count
+                                g.DrawString(HeaderText(s.PrintInfo.Header, pageNo, pages), f, Brushes.Black, PrintMargin, PrintMargin)
+                                g.DrawString(HeaderText(s.PrintInfo.Footer, pageNo, pages) & "  " & pageNo, f, Brushes.Black, PrintMargin, page.Height - PrintMargin - 20)
                             End Using
                             Dim rows As List(Of Band) = PrintBands(s, True, rowStarts(ri), rEnd, body.Top)
                             Dim cols As List(Of Band) = PrintBands(s, False, colStarts(ci), cEnd, body.Left)
@@ -1247,6 +1248,15 @@ Namespace FarPoint.Win.Spread
                 Next
             Next
             Return files.ToArray()
+        End Function
+
+        ''' <summary>The text of a header or footer: its control codes (/fn"..", /fz"..", /cl"..", /fb1, /p, /pc, /ds,
+        ''' /n, //, /l /c /r) read as the grid reads them, font codes dropped; NUL padding prints as blanks.</summary>
+        Friend Shared Function HeaderText(text As String, pageNo As Integer, pages As Integer) As String
+            If text Is Nothing Then Return String.Empty
+            Return System.Text.RegularExpressions.Regex.Replace(text.Replace(ChrW(0), " "c), "/(?:fn|fz|cl)""[^""]*""|/f[bui]\d|/pc|/p|/ds|/n|//|/[lcr]",
+                Function(m) If(m.Value = "/pc", pages.ToString(), If(m.Value = "/p", pageNo.ToString(), If(m.Value = "/ds", Date.Today.ToShortDateString(),
+                    If(m.Value = "/n", vbLf, If(m.Value = "//", "/", String.Empty))))))
         End Function
 
         Private Shared Function PrintBands(s As SheetView, isRow As Boolean, first As Integer, last As Integer, start As Integer) As List(Of Band)

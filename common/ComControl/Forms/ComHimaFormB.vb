@@ -104,7 +104,7 @@ Namespace ComControl
 
 #Region "データ"
         ''' <summary>True while the screen is loading or refilling itself; the screens' handlers skip their work then.</summary>
-        Protected _LoadFlag As Boolean
+        Protected _LoadFlag As Boolean = True
         ''' <summary>The grade chosen in cmbNen.</summary>
         Protected _Nen As Integer
 
