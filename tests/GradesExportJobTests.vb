@@ -1,0 +1,180 @@
+Imports ComDB
+Imports PRJ_KoumuRenkei
+Imports NPOI.SS.UserModel
+Imports System.Windows.Forms
+
+''' <summary>
+''' The grades screen (F_KoumuAyumiL, 通知表) exports the class's grades in the format of the registered
+''' system (S01 of F_KoumuSettei): the export runs through OnExcelButton with its own dialogs answered
+''' (国語 ticked, OK, the file name typed into the save dialog) and the pupil's marks are read where the
+''' format puts them. The sample class (4年1組) has 国語 marks C/B/A and grade 2 for its first pupil in term 2.
+''' </summary>
+Public Class GradesExportJobTests
+
+    Private Shared Function Setup(ByVal s01 As String) As clsDB
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ".db")
+        Dim db As New clsDB(file)
+        db.Connect()
+        db.RunScript(IO.File.ReadAllText(SampleFile(), Text.Encoding.UTF8))
+        db.Execute("INSERT INTO M_PRINT_DEFAULT (TeacherId, Title, S01) VALUES ('101', 'F_KoumuSettei', @p0)", s01)
+        For Each jido As String In {"2026040101", "2026040102"}
+            db.Execute("INSERT INTO D_AYUMI_HYOKA (JidoId, Gaki, SubjectCd, KantenCd, Hyoka) VALUES (@p0, 2, 1, 1100, 'C'), (@p0, 2, 1, 1200, 'B'), (@p0, 2, 1, 1300, 'A')", jido)
+            db.Execute("INSERT INTO D_AYUMI_HYOTEI (JidoId, Gaki, SubjectCd, Hyotei) VALUES (@p0, 2, 1, 2)", jido)
+        Next
+        db.DisConnect(True)
+        DBGlobal.Login(db, "101")
+        ComShare.GL.clsGlobal.G_Nendo = DBGlobal.G_TC.Nendo
+        ComShare.GL.clsGlobal.G_TeacherId = "101"
+        ComShare.GL.clsGlobal.G_TeacherKbn = DBGlobal.G_TC.D_TC_INFO.TeacherKbn
+        ComShare.GL.clsGlobal.G_ClassId = "2026-0401"
+        ComShare.GL.clsGlobal.G_Nen = 4
+        ComShare.GL.clsGlobal.G_Gaki = 2
+        Return db
+    End Function
+
+    Private Shared Function SampleFile() As String
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do While dir IsNot Nothing
+            Dim p As String = IO.Path.Combine(dir, "stubs", "SampleData", "sample.sql")
+            If IO.File.Exists(p) Then Return p
+            dir = IO.Path.GetDirectoryName(dir)
+        Loop
+        Return "/work/main/stubs/SampleData/sample.sql"
+    End Function
+
+    ''' <summary>Answers the modal dialogs as a user would: ticks 国語 and presses OK on the settings dialog,
+    ''' types the path into the save (or open) dialog and presses its button, closes messages.</summary>
+    Private Shared Function Answer(ByVal path As String, Optional ByVal button As String = "btnOK") As Windows.Forms.Timer
+        Dim t As New Windows.Forms.Timer With {.Interval = 150}
+        Dim done As New HashSet(Of System.Windows.Forms.Form)
+        AddHandler t.Tick,
+            Sub()
+                Dim forms As List(Of System.Windows.Forms.Form) = Application.OpenForms.Cast(Of System.Windows.Forms.Form)().Where(Function(x) x.Visible AndAlso Not done.Contains(x)).ToList()
+                Dim box As System.Windows.Forms.Form = forms.FirstOrDefault(Function(x) x.GetType().Name.Contains("MessageBox"))
+                Dim fd As System.Windows.Forms.Form = forms.FirstOrDefault(Function(x) All(x).OfType(Of Button)().Any(Function(b) b.Text = "Save" OrElse b.Text = "Open"))
+                Dim sub1 As System.Windows.Forms.Form = forms.OfType(Of ComControl.ComHimaSubFormA)().LastOrDefault()
+                If box IsNot Nothing Then
+                    box.Close()
+                ElseIf fd IsNot Nothing Then
+                    done.Add(fd)
+                    All(fd).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                    All(fd).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                ElseIf sub1 IsNot Nothing Then
+                    done.Add(sub1)
+                    Dim chk As Control = sub1.Controls.Find("chkSubjectCd1", True).FirstOrDefault()
+                    If chk IsNot Nothing AndAlso chk.Visible AndAlso chk.Enabled Then CType(chk, CheckBox).Checked = True
+                    Dim ok As Control = sub1.Controls.Find(button, True)(0)
+                    ' Clicked after the tick returns, so the timer goes on answering the dialogs the click opens.
+                    sub1.BeginInvoke(Sub() ok.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing).Invoke(ok, {EventArgs.Empty}))
+                End If
+            End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    ''' <summary>Runs a button's method of the grades screen with its dialogs answered (the file named by path).</summary>
+    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK")
+        Using frm As New F_KoumuAyumiL, t As Windows.Forms.Timer = Answer(path, button)
+            frm.ExecMode = F_KoumuAyumiL.起動モード.通知表
+            frm.Show()
+            Dim m As Reflection.MethodInfo = GetType(F_KoumuAyumiL).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            m.Invoke(frm, If(m.GetParameters().Length = 0, Nothing, New Object() {Nothing, EventArgs.Empty}))
+        End Using
+    End Sub
+
+    ''' <summary>Runs the Excel button of the grades screen and returns the sheet written to the file.</summary>
+    Private Shared Function Export(ByVal s01 As String, ByVal ext As String, Optional ByVal method As String = "OnExcelButton") As ISheet
+        Setup(s01)
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ext)
+        Run(method, path)
+        Return Book(path).GetSheetAt(0)
+    End Function
+
+    Private Shared Function Book(ByVal path As String) As IWorkbook
+        Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read)
+            Return WorkbookFactory.Create(fs)
+        End Using
+    End Function
+
+    Private Shared Function Cell(ByVal sh As ISheet, ByVal a1 As String) As String
+        Dim r As New NPOI.SS.Util.CellReference(a1)
+        Dim c As ICell = sh.GetRow(r.Row)?.GetCell(r.Col)
+        If c Is Nothing Then Return String.Empty
+        Return If(c.CellType = CellType.Numeric, c.NumericCellValue.ToString(), c.StringCellValue)
+    End Function
+
+    <Fact>
+    Public Sub C4PutsPupilsInRowsFromThree()
+        Dim sh As ISheet = Export("1", ".xlsx")
+        Assert.Equal({"K0001", "青木 大翔", "国語", "C", "B", "A", "2"}, {Cell(sh, "A3"), Cell(sh, "E3"), Cell(sh, "F1"), Cell(sh, "F3"), Cell(sh, "G3"), Cell(sh, "H3"), Cell(sh, "I3")})
+    End Sub
+
+    <Fact>
+    Public Sub TeCompassLabelsItsHeaderAndPutsPupilsFromRow15()
+        Dim sh As ISheet = Export("11", ".xlsx")
+        Assert.Equal({"年度", "2026年度", "組", "1組", "国語", "社会"}, {Cell(sh, "A6"), Cell(sh, "B6"), Cell(sh, "A9"), Cell(sh, "B9"), Cell(sh, "D12"), Cell(sh, "H12")})
+        Assert.Equal({"K0001", "青木 大翔", "C", "B", "A", "2"}, {Cell(sh, "A15"), Cell(sh, "C15"), Cell(sh, "D15"), Cell(sh, "E15"), Cell(sh, "F15"), Cell(sh, "G15")})
+    End Sub
+
+    <Fact>
+    Public Sub ClarinetLabelsMatchItsColumns()
+        Dim sh As ISheet = Export("7", ".xlsx")
+        Assert.Equal({"連携№", "K0001", "氏名", "青木 大翔", "国語", "C", "2"}, {Cell(sh, "B3"), Cell(sh, "B4"), Cell(sh, "G3"), Cell(sh, "G4"), Cell(sh, "I2"), Cell(sh, "I4"), Cell(sh, "L4")})
+    End Sub
+
+    <Fact>
+    Public Sub F1WritesASheetPerSubject()
+        Dim sh As ISheet = Export("8", ".xlsx")
+        Assert.Equal({"国語", "連携№", "K0001", "番号", "氏名", "青木 大翔", "C", "B", "A"}, {sh.SheetName, Cell(sh, "A4"), Cell(sh, "A5"), Cell(sh, "B4"), Cell(sh, "C4"), Cell(sh, "C5"), Cell(sh, "D5"), Cell(sh, "E5"), Cell(sh, "F5")})
+    End Sub
+
+    <Fact>
+    Public Sub ElvebexPutsViewpointsInRowsAndTermsInColumns()
+        Dim sh As ISheet = Export("5", ".xlsx")
+        ' Without a saved setting the grade columns are left out: three term columns a pupil, 2学期 in the second.
+        Assert.Equal({"K0001", "2学期", "国語", "知識・技能", "C", "B", "C"}, {Cell(sh, "H1"), Cell(sh, "I6"), Cell(sh, "F7"), Cell(sh, "G7"), Cell(sh, "I7"), Cell(sh, "I8"), Cell(sh, "L7")})
+    End Sub
+
+    <Fact>
+    Public Sub MimenixPutsSubjectsInFixedColumns()
+        Dim sh As ISheet = Export("4", ".xlsx")
+        Assert.Equal({"国語", "青木 大翔", "C", "B", "A"}, {Cell(sh, "C6"), Cell(sh, "B8"), Cell(sh, "C8"), Cell(sh, "D8"), Cell(sh, "E8")})
+    End Sub
+
+    <Fact>
+    Public Sub EduoWritesTheXlsTemplate()
+        Dim sh As ISheet = Export("9", ".xls")
+        Assert.Equal({"K0001", "青木 大翔", "C", "B", "A", "2"}, {Cell(sh, "A2"), Cell(sh, "E2"), Cell(sh, "F2"), Cell(sh, "G2"), Cell(sh, "H2"), Cell(sh, "I2")})
+    End Sub
+
+    <Fact>
+    Public Sub OtherSystemsGetTheClassList()
+        Dim sh As ISheet = Export("2", ".xlsx")
+        Assert.Equal({"国語", "青木 大翔", "C", "B", "A", "2"}, {Cell(sh, "C2"), Cell(sh, "B4"), Cell(sh, "C4"), Cell(sh, "D4"), Cell(sh, "E4"), Cell(sh, "F4")})
+    End Sub
+
+    <Fact>
+    Public Sub ListButtonWritesTheScreensList()
+        Dim sh As ISheet = Export("1", ".xlsx", "btnExcelIchiran_Click")
+        Assert.Equal({"国語", "青木 大翔", "C", "B", "A", "2"}, {Cell(sh, "C2"), Cell(sh, "B4"), Cell(sh, "C4"), Cell(sh, "D4"), Cell(sh, "E4"), Cell(sh, "F4")})
+    End Sub
+
+    <Fact>
+    Public Sub TakenOutGradesEditedInTheWorkbookAreReadBack()
+        Dim db As clsDB = Setup("1")
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Run("btnExcelRW_Click", path, "btnWrite")
+        ' Row 4 is the first pupil; D is 国語 知識・技能, G its grade.
+        Dim wb As IWorkbook = Book(path)
+        Assert.Equal({"2026040101", "C", "2"}, {Cell(wb.GetSheetAt(0), "A4"), Cell(wb.GetSheetAt(0), "D4"), Cell(wb.GetSheetAt(0), "G4")})
+        wb.GetSheetAt(0).GetRow(3).GetCell(3).SetCellValue("A")
+        Using fs As New IO.FileStream(path, IO.FileMode.Create) : wb.Write(fs) : End Using
+        Run("btnExcelRW_Click", path, "btnRead")
+        Assert.Equal("A", db.Fill("SELECT Hyoka FROM D_AYUMI_HYOKA WHERE JidoId = '2026040101' AND Gaki = 2 AND SubjectCd = 1 AND KantenCd = 1100").Rows(0)(0).ToString())
+    End Sub
+
+End Class
