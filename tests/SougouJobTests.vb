@@ -12,7 +12,7 @@ Imports PRJ_KoumuRenkei
 Public Class SougouJobTests
 
     Private Const ROW As Integer = 3        ' the first pupil row, below the three heading rows
-    Private Const JIDO As String = "J2026040101"
+    Private Const JIDO As String = "2026040101"
 
     Private Shared Sub NewDatabase()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "sougoujob_" & Guid.NewGuid().ToString("N") & ".db")
