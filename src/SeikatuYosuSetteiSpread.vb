@@ -143,10 +143,12 @@ Public Class SeikatuYosuSetteiSpread
         If blnDown = True Then
             pre = col + 1
         End If
-        ' The check states go into both records before the swap because DisplayData redraws column
-        ' 1 from HyojiFlg. Without this, unsaved check changes in the two rows would be lost.
+        ' The check states and texts go into both records before the swap because DisplayData redraws
+        ' the row from the record. Without this, unsaved changes in the two rows would be lost.
         DataPreAdd = Me.ActiveSheet.Rows(col).Tag
         DataOrijinal = Me.ActiveSheet.Rows(pre).Tag
+        DataPreAdd.Komoku = Me.ActiveSheet.Cells(col, 3).Text : DataPreAdd.Yosu = Me.ActiveSheet.Cells(col, 4).Text
+        DataOrijinal.Komoku = Me.ActiveSheet.Cells(pre, 3).Text : DataOrijinal.Yosu = Me.ActiveSheet.Cells(pre, 4).Text
         If CBool(Me.ActiveSheet.Cells(col, 1).Value) Then
             DataPreAdd.HyojiFlg = 1
         Else

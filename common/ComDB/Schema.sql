@@ -106,7 +106,8 @@ INSERT INTO S_SEIKATSU_YOSU_DEFAULT (Nen, Gaki, RenNo, Komoku, Yosu)
         (8, '勤労・奉仕', '進んで働き、人の役に立とうとする'),
         (9, '公正・公平', '誰に対しても公平に接する'),
         (10, '公共心・公徳心', 'みんなの物を大切にし、きまりを守る'))
- SELECT N.Nen, G.Gaki, I.RenNo, I.Komoku, I.Yosu FROM N, G, I;
+      , R(RenNo) AS (SELECT 1 UNION ALL SELECT RenNo + 1 FROM R WHERE RenNo < 25)
+ SELECT N.Nen, G.Gaki, R.RenNo, IFNULL(I.Komoku, ''), IFNULL(I.Yosu, '') FROM N, G, R LEFT JOIN I ON I.RenNo = R.RenNo;
 
 INSERT INTO M_KENIN (KeninCd, KeninNm) VALUES (0, 'なし'), (1, '1'), (2, '2'), (3, '3'), (4, '4'), (5, '5');
 

@@ -42,6 +42,8 @@ Namespace ComTeacher
             L_TC_GAKUSYU_HYOTEI_KOUMU.Reload(db, Me.TeacherId, nen, sy, tc)
             L_TC_SEIKATSU_YOSU_SAVE = New LIST_TC_SEIKATSU_YOSU_SAVE()
             L_TC_SEIKATSU_YOSU_SAVE.SelectKomu(db, Me.TeacherId, If(blnAllNen, -1, nen))
+            ' A teacher who has saved no items of the grade starts from the standard ones.
+            If L_TC_SEIKATSU_YOSU_SAVE.LIST.Count = 0 AndAlso Not blnAllNen Then L_TC_SEIKATSU_YOSU_SAVE.LoadDefault(db, nen, -1, Me.TeacherId)
             L_TC_AYUMI_HYOTEI = New LIST_TC_AYUMI_HYOTEI(db, "M_AYUMI_HYOTEI", Me.TeacherId, nen)
             L_TC_SIDO_HYOTEI = New LIST_TC_SIDO_HYOTEI(db, "M_SIDO_HYOTEI", Me.TeacherId, nen)
             L_TC_TANGEN_HYOKA = New LIST_TC_TANGEN_HYOKA(db, Me.TeacherId, nen)

@@ -42,7 +42,7 @@ Namespace ComTeacher
 
         ''' <summary>
         ''' Fills the list with the standard items of the grade (S_SEIKATSU_YOSU_DEFAULT) for the
-        ''' term (-1 = every term), all shown, for the teacher. Nothing is stored until Save.
+        ''' term (-1 = every term), those with a name shown, for the teacher. Nothing is stored until Save.
         ''' </summary>
         Public Sub LoadDefault(ByVal db As ComDB.clsDB, ByVal nen As Integer, ByVal gaki As Integer, ByVal teacherId As String)
             For Each r As DataRow In db.Fill("SELECT Nen, Gaki, RenNo, Komoku, Yosu FROM S_SEIKATSU_YOSU_DEFAULT " &
@@ -54,7 +54,7 @@ Namespace ComTeacher
                     .RenNo = ComDB.DBValue.ToInt(r("RenNo")),
                     .Komoku = ComDB.DBValue.ToStr(r("Komoku")),
                     .Yosu = ComDB.DBValue.ToStr(r("Yosu")),
-                    .HyojiFlg = 1,
+                    .HyojiFlg = If(ComDB.DBValue.ToStr(r("Komoku")) = String.Empty, 0, 1),
                     .Sort = ComDB.DBValue.ToInt(r("RenNo"))})
             Next
         End Sub

@@ -554,10 +554,9 @@ Namespace FarPoint.Win.Spread
                     sf.LineAlignment = If(v = CellVerticalAlignment.Top, StringAlignment.Near, If(v = CellVerticalAlignment.Bottom, StringAlignment.Far, StringAlignment.Center))
                     If tct Is Nothing OrElse Not (tct.WordWrap OrElse tct.Multiline) Then sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
                     If tct IsNot Nothing AndAlso tct.TextOrientation = FarPoint.Win.TextOrientation.TextTopDownRTL Then
-                        sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.DirectionVertical
-                        Dim t As StringAlignment = sf.Alignment
-                        sf.Alignment = sf.LineAlignment
-                        sf.LineAlignment = If(t = StringAlignment.Near, StringAlignment.Far, If(t = StringAlignment.Far, StringAlignment.Near, t))
+                        ' Upright characters one under another (Mono's vertical string format draws them out of place).
+                        text = String.Join(vbLf, text.Replace(vbCr, "").Replace(vbLf, "").Select(Function(ch) ch.ToString()))
+                        sf.FormatFlags = sf.FormatFlags And Not StringFormatFlags.NoWrap
                     End If
                     sf.Trimming = StringTrimming.None
                     Dim fore As Color = If(cell.ForeColor.IsEmpty, If(header, SystemColors.ControlText, ForeColor), cell.ForeColor)
@@ -1231,8 +1230,9 @@ Namespace FarPoint.Win.Spread
                             g.Clear(Color.White)
                             OnPrintBackground(New PrintBackgroundEventArgs(g, pageNo, New Rectangle(Point.Empty, page)))
                             Using f As New Font(Font.FontFamily, 9)
-                                g.DrawString(s.PrintInfo.Header, f, Brushes.Black, PrintMargin, PrintMargin)
-                                g.DrawString(s.PrintInfo.Footer & "  " & pageNo, f, Brushes.Black, PrintMargin, page.Height - PrintMargin - 20)
+                                Dim pages As Integer = colStarts.Count * rowStarts.Count
+                                g.DrawString(PrintText(s.PrintInfo.Header, pageNo, pages), f, Brushes.Black, PrintMargin, PrintMargin)
+                                g.DrawString(PrintText(s.PrintInfo.Footer, pageNo, pages) & "  " & pageNo, f, Brushes.Black, PrintMargin, page.Height - PrintMargin - 20)
                             End Using
                             Dim rows As List(Of Band) = PrintBands(s, True, rowStarts(ri), rEnd, body.Top)
                             Dim cols As List(Of Band) = PrintBands(s, False, colStarts(ci), cEnd, body.Left)
@@ -1247,6 +1247,14 @@ Namespace FarPoint.Win.Spread
                 Next
             Next
             Return files.ToArray()
+        End Function
+
+        ''' <summary>A header or footer as printed: the font codes (/fn"..", /fz"..", /cl"..", /fb1 ..) dropped,
+        ''' /p the page, /pc the page count, /ds the date, /n a new line, // a slash, padding characters as spaces.</summary>
+        Private Shared Function PrintText(text As String, pageNo As Integer, pages As Integer) As String
+            Return System.Text.RegularExpressions.Regex.Replace(If(text, ""), "//|/pc|/p|/ds|/n|/(fn|fz|cl)""[^""]*""|/f[bui]\d",
+                Function(m) If(m.Value = "//", "/", If(m.Value = "/pc", pages.ToString(), If(m.Value = "/p", pageNo.ToString(),
+                    If(m.Value = "/ds", Date.Today.ToString("yyyy/MM/dd"), If(m.Value = "/n", vbLf, "")))))).Replace(ControlChars.NullChar, " "c)
         End Function
 
         Private Shared Function PrintBands(s As SheetView, isRow As Boolean, first As Integer, last As Integer, start As Integer) As List(Of Band)

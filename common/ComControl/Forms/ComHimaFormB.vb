@@ -103,8 +103,8 @@ Namespace ComControl
 #End Region
 
 #Region "データ"
-        ''' <summary>True while the screen is loading or refilling itself; the screens' handlers skip their work then.</summary>
-        Protected _LoadFlag As Boolean
+        ''' <summary>True while the screen is built, loading or refilling itself; the screens' handlers skip their work then.</summary>
+        Protected _LoadFlag As Boolean = True
         ''' <summary>The grade chosen in cmbNen.</summary>
         Protected _Nen As Integer
 

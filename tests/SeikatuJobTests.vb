@@ -1,0 +1,88 @@
+Imports ComDB
+Imports PRJ_KoumuRenkei
+
+''' <summary>School life (学校生活のようす): the items set in F_SeikatuSettei, the marks of F_KoumuSeikatu.</summary>
+Public Class SeikatuJobTests
+
+    Private Const TEACHER As String = "101"
+    Private Const CLASS_ID As String = "2026-0401"
+
+    ''' <summary>A new database with a class of two pupils (4年), the whole year (9) chosen, symbols G/S/N.</summary>
+    Private Shared Function Setup() As clsDB
+        Dim path As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "seikatu_" & Guid.NewGuid().ToString("N") & ".db")
+        Dim db As New clsDB(path)
+        db.Connect()
+        db.Execute("INSERT INTO M_NENDO (Nendo, GakoNm, Gakisei, CurrentFlg) VALUES (2026, 'テスト小学校', 1, 1)")
+        db.Execute("INSERT INTO M_TEACHER (TeacherId, TeacherNm, TeacherKbn) VALUES (@p0, '山田 花子', 0)", TEACHER)
+        db.Execute("INSERT INTO M_CLASS (ClassId, Nendo, Nen, Kumi) VALUES (@p0, 2026, 4, '1')", CLASS_ID)
+        db.Execute("INSERT INTO M_TEACHER_CLASS (TeacherId, ClassId, TeacherKbn) VALUES (@p0, @p1, 0)", TEACHER, CLASS_ID)
+        db.Execute("INSERT INTO D_JIDO (JidoId, ClassId, MeiboNo, Name) VALUES ('J1', @p0, 1, '青木 大翔'), ('J2', @p0, 2, '石井 結衣')", CLASS_ID)
+        db.DisConnect(True)
+        DBGlobal.Login(db, TEACHER)
+        ComShare.GL.clsGlobal.G_TeacherId = TEACHER
+        ComShare.GL.clsGlobal.G_ClassId = CLASS_ID
+        ComShare.GL.clsGlobal.G_Nen = 4
+        ComShare.GL.clsGlobal.G_Gaki = 9
+        Dim def As ComTeacher.TC_PRINT_DEFAULT = DBGlobal.G_TC.L_TC_PRINT_DEFAULT.校務支援生活のようす評価記号
+        def.S01 = "G" : def.S02 = "S" : def.S03 = "N"
+        Return db
+    End Function
+
+    Private Shared Function Field(Of T)(ByVal frm As Object, ByVal name As String) As T
+        Return CType(frm.GetType().GetField("_" & name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm), T)
+    End Function
+
+    Private Shared Sub Run(ByVal frm As Object, ByVal method As String)
+        frm.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub ItemsSetAndMovedInTheSettingsHeadTheEntryScreen()
+        Dim db As clsDB = Setup()
+        Using frm As New F_SeikatuSettei
+            frm.Show()
+            Dim spr As SeikatuYosuSetteiSpread = Field(Of SeikatuYosuSetteiSpread)(frm, "sprData")
+            ' The standard ten items are shown, rows 11 to 25 are free.
+            Assert.Equal("基本的な生活習慣", spr.ActiveSheet.Cells(1, 3).Text)
+            spr.ActiveSheet.Cells(11, 1).Value = True
+            spr.ActiveSheet.Cells(11, 3).Value = "読書"
+            spr.ActiveSheet.SetActiveCell(11, 3)
+            spr.MoveUpDown(False)
+            Run(frm, "SaveData")
+        End Using
+        Dim saved As DataTable = db.Fill("SELECT Komoku, Sort FROM M_SEIKATSU_YOSU_SAVE WHERE Gaki = 9 AND RenNo = 11")
+        Assert.Equal("読書", saved.Rows(0)("Komoku").ToString())
+        Assert.Equal(10, CInt(saved.Rows(0)("Sort")))
+
+        Using frm As New F_KoumuSeikatu
+            frm.Show()
+            Dim spr As SeikatuMainSpread = Field(Of SeikatuMainSpread)(frm, "sprData")
+            ' Items from column 3 in their order: the tenth is the moved one, eleven in all.
+            Assert.Equal("読書", spr.ActiveSheet.Cells(1, 12).Text)
+            Assert.Equal("公共心・公徳心", spr.ActiveSheet.Cells(1, 13).Text)
+            Assert.Equal(11 + 6, spr.ActiveSheet.ColumnCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MarksSetForAllAreCountedSavedAndShownAgain()
+        Dim db As clsDB = Setup()
+        Using frm As New F_KoumuSeikatu
+            frm.Show()
+            Dim spr As SeikatuMainSpread = Field(Of SeikatuMainSpread)(frm, "sprData")
+            spr.SetAllHyoka("B")
+            ' Totals of the first item: none G, two S, none N.
+            Assert.Equal("2", spr.ActiveSheet.Cells(spr.ActiveSheet.RowCount - 2, 3).Text)
+            Assert.Equal("0", spr.ActiveSheet.Cells(spr.ActiveSheet.RowCount - 3, 3).Text)
+            Run(frm, "SaveData")
+        End Using
+        Assert.Equal(20, CInt(db.Fill("SELECT COUNT(*) AS n FROM D_AYUMI_SEIKATSU WHERE Gaki = 9 AND Hyoka = 'B'").Rows(0)("n")))
+
+        Using frm As New F_KoumuSeikatu
+            frm.Show()
+            Dim spr As SeikatuMainSpread = Field(Of SeikatuMainSpread)(frm, "sprData")
+            Assert.Equal("2", spr.ActiveSheet.Cells(spr.ActiveSheet.RowCount - 2, 5).Text)
+        End Using
+    End Sub
+
+End Class
