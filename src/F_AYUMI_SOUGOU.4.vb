@@ -202,7 +202,7 @@ Partial Public Class F_AYUMI_SOUGOU
                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(13, 7)).Attr.Box(AdvanceSoftware.ExcelCreator.BoxType.xlDataBox, AdvanceSoftware.ExcelCreator.BorderStyle.xlThin, AdvanceSoftware.ExcelCreator.xlColor.xlBlack)
                 Else
                     If Shido.S01 = "4" Then '宮城
-                        XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(3, 3)).Value = "活動のようす"
+                        XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(2, 3)).Value = "活動のようす" ' beside 番号 and 氏名 in the heading row 2; the data start in row 3
 
                     Else
 
@@ -407,8 +407,8 @@ Partial Public Class F_AYUMI_SOUGOU
                     '画面描画禁止
                     xlsApp.ScreenUpdating = False
 
-                    'シート選択
-                    xlsSheet = CType(xlsSheets.Item(D_CL_INFO.Nen.ToString & " 年 " & D_CL_INFO.Kumi & " 組"), Excel.Worksheet)
+                    'シート選択 (the S01 = "11" layout named its sheet "Sheet1" above)
+                    xlsSheet = CType(xlsSheets.Item(If(Shido.S01 = "11", "Sheet1", D_CL_INFO.Nen.ToString & " 年 " & D_CL_INFO.Kumi & " 組")), Excel.Worksheet)
 
                     'セル(全体)
                     xlsRange = xlsSheet.Cells

@@ -115,4 +115,37 @@ Public Class ListLayoutJobTests
         End Using
     End Sub
 
+    Private Shared Function TermList(ByVal code As String) As ISheet
+        Setup(code)
+        Dim f As New F_AYUMI_SOUGOU With {.ExecMode = F_AYUMI_SOUGOU.起動モード.通知表, .ShowInTaskbar = False}
+        f.Show()
+        Try
+            Return Export(".xlsx", Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.GetType().GetProperty("btnExcelIchiran", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f), {EventArgs.Empty}))
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+    End Function
+
+    Private Shared Function Boxes(ByVal sh As ISheet) As List(Of String)
+        Return DirectCast(sh.CreateDrawingPatriarch(), NPOI.XSSF.UserModel.XSSFDrawing).GetShapes().OfType(Of NPOI.XSSF.UserModel.XSSFSimpleShape)().Select(Function(s) s.Text).Where(Function(s) s <> "").ToList()
+    End Function
+
+    <Fact>
+    Public Sub TeCompassTermListGetsItsStampBoxes()
+        Dim sh As ISheet = TermList("11")
+        ' The stamp-box row goes on top: headings in row 15, the first pupil in row 16.
+        Assert.Equal({"番号", "氏名", "学級活動"}, {Text(sh, 14, 0), Text(sh, 14, 1), Text(sh, 14, 3)})
+        Assert.Equal({"1", "岡田 翼", "学級目標をまとめた。", "学級全体を見て行動しました。"}, {Text(sh, 15, 0), Text(sh, 15, 1), Text(sh, 15, 3), Text(sh, 15, 10)})
+        Assert.Equal({"担任", "教頭", "校長"}, Boxes(sh))
+    End Sub
+
+    <Fact>
+    Public Sub YokohamaTermListHeadsTheCommentColumn()
+        Dim sh As ISheet = TermList("4")
+        Assert.Equal({"番号", "氏名", "活動のようす"}, {Text(sh, 2, 0), Text(sh, 2, 1), Text(sh, 2, 2)})
+        Assert.Equal({"1", "岡田 翼", "学級全体を見て行動しました。"}, {Text(sh, 3, 0), Text(sh, 3, 1), Text(sh, 3, 2)})
+        Assert.Equal(3, Boxes(sh).Count)
+    End Sub
+
 End Class
