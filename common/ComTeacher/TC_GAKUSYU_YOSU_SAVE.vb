@@ -219,8 +219,8 @@ Namespace ComTeacher
                     tid, nen, gaki, subjectCd)
                 For Each r As DataRow In _db.Fill("SELECT DISTINCT Nen, Gaki FROM S_GAKUSYU_YOSU_DEFAULT WHERE (@p0 = -1 OR Nen = @p0) AND (@p1 = -1 OR Gaki = @p1)", nen, gaki).Rows
                     Dim title As String = "F_KantenSettei" & ComDB.DBValue.ToStr(r("Nen")) & ComDB.DBValue.ToStr(r("Gaki"))
-                    Dim cols As String = "TeacherId, Title, S01, S02, S11, S12, S13, S18, S19, S20, S21"
-                    _db.Execute("INSERT OR IGNORE INTO M_PRINT_DEFAULT (" & cols & ") VALUES (@p0, @p1, '3', '3', 'A', 'B', 'C', '3', '2', '1', '1')", tid, title)
+                    Dim cols As String = "TeacherId, Title, S01, S02, S11, S12, S13, S14, S15, S16, S17, S18, S19, S20, S21"
+                    _db.Execute("INSERT OR IGNORE INTO M_PRINT_DEFAULT (" & cols & ") VALUES (@p0, @p1, '3', '3', 'A', 'B', 'C', 'D', 'E', '5', '4', '3', '2', '1', '1')", tid, title)
                 Next
             End If
         End Sub

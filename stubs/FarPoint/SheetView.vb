@@ -53,6 +53,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Integer)
                 If v < Store.RowCount Then Store.Shift(True, v, v - Store.RowCount) Else Store.RowCount = v
+                If _activeRow >= v Then _activeRow = Math.Max(0, v - 1)
                 NotifyChanged(Store, -1, -1, -1, -1)
             End Set
         End Property
@@ -63,6 +64,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(v As Integer)
                 If v < Store.ColumnCount Then Store.Shift(False, v, v - Store.ColumnCount) Else Store.ColumnCount = v
+                If _activeCol >= v Then _activeCol = Math.Max(0, v - 1)
                 NotifyChanged(Store, -1, -1, -1, -1)
             End Set
         End Property
