@@ -85,4 +85,66 @@ Public Class SeikatuJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub YearMarksArePastedFromTheTermsKeepingThoseEntered()
+        Dim db As clsDB = Setup()
+        db.Execute("INSERT INTO D_AYUMI_SEIKATSU (JidoId, Gaki, RenNo, Hyoka) VALUES ('J1',1,1,'A'),('J1',3,1,'B'),('J2',1,1,'C'),('J2',1,3,'B'),('J2',9,1,'A')")
+        Using frm As New F_KoumuSeikatu
+            frm.Show()
+            Dim cls As New PRJ_Ayumi.clsGakusyuYosu With {.C_DB = DBGlobal.G_DB, .C_SY = DBGlobal.G_SY, .C_TC = DBGlobal.G_TC, .C_TCN = frm.C_TCN, .C_CL = frm.C_CL,
+                .NenkanPasteExecMode = PRJ_Ayumi.F_AyumiPasteNenkan.起動モード._9_校務支援用}
+            cls.PasteNenkanHyoka(PRJ_Ayumi.F_AyumiPasteNenkan.貼り付け元.学期, False)
+        End Using
+        Dim rows As DataTable = db.Fill("SELECT JidoId || RenNo || Hyoka AS v FROM D_AYUMI_SEIKATSU WHERE Gaki = 9 AND Hyoka <> '' ORDER BY JidoId, RenNo")
+        ' A tie gives the later term's mark; a year mark already entered stays.
+        Assert.Equal({"J11B", "J21A", "J23B"}, rows.Rows.Cast(Of DataRow)().Select(Function(r) r("v").ToString()).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MenuDeleteAndClearEmptyTheYearOnly()
+        Dim db As clsDB = Setup()
+        db.Execute("INSERT INTO D_AYUMI_SEIKATSU (JidoId, Gaki, RenNo, Hyoka) VALUES ('J1',1,1,'A')")
+        Using frm As New F_KoumuSeikatu
+            frm.Show()
+            Dim spr As SeikatuMainSpread = Field(Of SeikatuMainSpread)(frm, "sprData")
+            spr.SetAllHyoka("A")
+            Dim row As Integer = Enumerable.Range(2, spr.ActiveSheet.RowCount - 2).First(Function(r) Equals(spr.ActiveSheet.Cells(r, 1).Tag, 9))
+            spr.ActiveSheet.SetActiveCell(row, 3)
+            Dim menu As Windows.Forms.ContextMenuStrip = CType(GetType(ComSpread.ComSpread).GetField("_menu", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(spr), Windows.Forms.ContextMenuStrip)
+            menu.Items.Cast(Of Windows.Forms.ToolStripItem)().First(Function(i) i.Text = "削除").PerformClick()
+            spr.DoValidatingEvent()
+            Run(frm, "SaveData")
+            Assert.Equal(19, CInt(db.Fill("SELECT COUNT(*) AS n FROM D_AYUMI_SEIKATSU WHERE Gaki = 9 AND Hyoka = 'A'").Rows(0)("n")))
+            spr.ClearHyoka()
+            Run(frm, "SaveData")
+        End Using
+        Assert.Equal(1, CInt(db.Fill("SELECT COUNT(*) AS n FROM D_AYUMI_SEIKATSU WHERE Hyoka <> ''").Rows(0)("n")))
+    End Sub
+
+    <Fact>
+    Public Sub PreviousTermItemsAreCopiedAndTheirTextCleared()
+        Dim db As clsDB = Setup()
+        ComShare.GL.clsGlobal.G_Gaki = 1
+        Using frm As New F_SeikatuSettei
+            frm.Show()
+            Dim spr As SeikatuYosuSetteiSpread = Field(Of SeikatuYosuSetteiSpread)(frm, "sprData")
+            spr.ActiveSheet.Cells(11, 1).Value = True
+            spr.ActiveSheet.Cells(11, 3).Value = "読書"
+            Run(frm, "SaveData")
+        End Using
+        ComShare.GL.clsGlobal.G_Gaki = 2
+        Using frm As New F_SeikatuSettei
+            frm.Show()
+            Dim spr As SeikatuYosuSetteiSpread = Field(Of SeikatuYosuSetteiSpread)(frm, "sprData")
+            frm.GetType().GetMethod("btnPasteGaki_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+            Assert.Equal("読書", spr.ActiveSheet.Cells(11, 3).Text)
+            spr.ClearHyokaKomoku()
+            Run(frm, "SaveData")
+        End Using
+        Dim saved As DataTable = db.Fill("SELECT RenNo, Komoku, Yosu FROM M_SEIKATSU_YOSU_SAVE WHERE Gaki = 2 AND RenNo IN (1, 11) ORDER BY RenNo")
+        Assert.Equal("基本的な生活習慣", saved.Rows(0)("Komoku").ToString())
+        Assert.Equal("", saved.Rows(0)("Yosu").ToString())
+        Assert.Equal("読書", saved.Rows(1)("Komoku").ToString())
+    End Sub
+
 End Class
