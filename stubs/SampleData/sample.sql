@@ -3,7 +3,7 @@
 -- with six pupils, some with and some without a school-affairs linkage number (RenkeiNo), one
 -- transferred out (TenFlg = 1). Loaded into a new database by the start (--sample <file>).
 
-INSERT INTO M_NENDO (Nendo, GakoNm, Gakisei, CurrentFlg) VALUES (2026, 'ひまわり市立ひまわり小学校', 1, 1);
+INSERT INTO M_NENDO (Nendo, GakoNm, Gakisei, CurrentFlg) VALUES (2026, 'さくら市立さくら小学校', 1, 1);
 
 -- TeacherKbn 0 = class teacher (学級担任).
 INSERT INTO M_TEACHER (TeacherId, TeacherNm, TeacherKbn, NiniHanei) VALUES ('101', '山田 花子', 0, 0);
