@@ -32,6 +32,7 @@ Public Class AyumiToolsJobTests
         ComShare.GL.clsGlobal.G_ClassId = CLASS_ID
         ComShare.GL.clsGlobal.G_Nen = 5
         ComShare.GL.clsGlobal.G_Gaki = 1
+        ComShare.GL.clsGlobal.G_SubjectCd = 0
     End Sub
 
     Private Shared Sub Exec(ByVal db As clsDB, ByVal sql As String)
@@ -78,7 +79,7 @@ Public Class AyumiToolsJobTests
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal)
-                               If dlg Is Nothing Then Exit Sub
+                               If dlg Is Nothing OrElse Not dlg.Visible Then Exit Sub
                                Dim all As New List(Of Control)
                                Dim walk As Action(Of Control) = Sub(c)
                                                                     all.Add(c)
