@@ -440,16 +440,16 @@ Partial Public Class F_KoumuAyumiL
                     Else
 
                         Select Case sySub.SubjectCd
-                            Case ComShare.CS.教科コード.生活科.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S01
-                            Case ComShare.CS.教科コード.国語.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S02
-                            Case ComShare.CS.教科コード.英語１.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S03
-                            Case ComShare.CS.教科コード.英語２.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S04
-                            Case ComShare.CS.教科コード.社会科.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S05
-                            Case ComShare.CS.教科コード.数学.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S06
-                            Case ComShare.CS.教科コード.理科.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S07
-                            Case ComShare.CS.教科コード.音楽.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S08
-                            Case ComShare.CS.教科コード.図画工作.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S09
-                            Case ComShare.CS.教科コード.保健体育.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S10
+                            Case ComShare.CS.教科コード.Ａ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S01
+                            Case ComShare.CS.教科コード.Ｂ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S02
+                            Case ComShare.CS.教科コード.Ｃ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S03
+                            Case ComShare.CS.教科コード.Ｄ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S04
+                            Case ComShare.CS.教科コード.Ｅ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S05
+                            Case ComShare.CS.教科コード.Ｆ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S06
+                            Case ComShare.CS.教科コード.Ｇ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S07
+                            Case ComShare.CS.教科コード.Ｈ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S08
+                            Case ComShare.CS.教科コード.Ｉ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S09
+                            Case ComShare.CS.教科コード.Ｋ.ToID : XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(E_ROW_Y_SubjectNm, ExlCol)).Value = defCmt.S10
                         End Select
                     End If
                     ' Subject titles step three columns per subject. This assumes each subject has

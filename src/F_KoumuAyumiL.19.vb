@@ -943,13 +943,11 @@ Partial Public Class F_KoumuAyumiL
                                             End If
                                         End If
 
-                                        ' Rows here line up with the viewpoint rows written above
-                                        ' only when this KantenCd test keeps exactly the
-                                        ' viewpoints that the GetPKanten test kept, in the same
-                                        ' order. iRowDataCt advances only inside this block.
-                                        If cSY.KantenCd = 11000 Or cSY.KantenCd = 12000 Or cSY.KantenCd = 13000 Then
-                                            Select Case cSY.KantenCd
-                                                Case 11000
+                                        ' The same GetPKanten test as the viewpoint rows above, so
+                                        ' the rows line up. iRowDataCt advances only inside this block.
+                                        If clsUtil.GetPKanten(cSY.KantenCd) = 11 Or clsUtil.GetPKanten(cSY.KantenCd) = 12 Or clsUtil.GetPKanten(cSY.KantenCd) = 13 Then
+                                            Select Case clsUtil.GetPKanten(cSY.KantenCd)
+                                                Case 11
                                                     ' The grade is looked up per subject, not per
                                                     ' viewpoint, so every row of one subject carries the
                                                     ' same grade. The check after the row merges three
@@ -961,7 +959,7 @@ Partial Public Class F_KoumuAyumiL
 
                                                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, iColDataCt + 1)).Value = PrintHyotei(clsUtil.gfncEmptyCnvInt(cSidoHyotei.Hyotei))
 
-                                                Case 12000
+                                                Case 12
                                                     cSidoHyoka = C_CL.L_JD_SIDO_HYOKA.FindData(CInt(cCL.JidoId), G_Gaki, cSY.SubjectCd, 12)
                                                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, iColDataCt)).Value = PrintHyoka(cSidoHyoka.Hyoka)
 
@@ -969,7 +967,7 @@ Partial Public Class F_KoumuAyumiL
 
                                                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, iColDataCt + 1)).Value = PrintHyotei(clsUtil.gfncEmptyCnvInt(cSidoHyotei.Hyotei))
 
-                                                Case 13000
+                                                Case 13
                                                     cSidoHyoka = C_CL.L_JD_SIDO_HYOKA.FindData(CInt(cCL.JidoId), G_Gaki, cSY.SubjectCd, 13)
                                                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, iColDataCt)).Value = PrintHyoka(cSidoHyoka.Hyoka)
 

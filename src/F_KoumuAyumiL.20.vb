@@ -93,9 +93,9 @@ Partial Public Class F_KoumuAyumiL
             ''//============================
             Select Case _Disp
                 Case 観点の位置.左側
-                    frmPrint.Orientation = FarPoint.Win.Spread.PrintOrientation.Landscape
-                Case 観点の位置.上側
                     frmPrint.Orientation = FarPoint.Win.Spread.PrintOrientation.Portrait
+                Case 観点の位置.上側
+                    frmPrint.Orientation = FarPoint.Win.Spread.PrintOrientation.Landscape
             End Select
             If frmPrint.ShowDialog(Me.GetWindow()) = DialogResult.OK Then
                 If _ExecMode = 起動モード.通知表 Then

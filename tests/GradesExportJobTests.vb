@@ -20,6 +20,8 @@ Public Class GradesExportJobTests
         For Each jido As String In {"2026040101", "2026040102"}
             db.Execute("INSERT INTO D_AYUMI_HYOKA (JidoId, Gaki, SubjectCd, KantenCd, Hyoka) VALUES (@p0, 2, 1, 1100, 'C'), (@p0, 2, 1, 1200, 'B'), (@p0, 2, 1, 1300, 'A')", jido)
             db.Execute("INSERT INTO D_AYUMI_HYOTEI (JidoId, Gaki, SubjectCd, Hyotei) VALUES (@p0, 2, 1, 2)", jido)
+            db.Execute("INSERT INTO D_SIDO_HYOKA (JidoId, Gaki, SubjectCd, KantenCd, Hyoka) VALUES (@p0, 2, 1, 11, 'A'), (@p0, 2, 1, 12, 'C'), (@p0, 2, 1, 13, 'B')", jido)
+            db.Execute("INSERT INTO D_SIDO_HYOTEI (JidoId, Gaki, SubjectCd, Hyotei) VALUES (@p0, 2, 1, 3)", jido)
         Next
         db.DisConnect(True)
         DBGlobal.Login(db, "101")
@@ -77,9 +79,9 @@ Public Class GradesExportJobTests
     End Function
 
     ''' <summary>Runs a button's method of the grades screen with its dialogs answered (the file named by path).</summary>
-    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK")
+    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal mode As F_KoumuAyumiL.起動モード = F_KoumuAyumiL.起動モード.通知表)
         Using frm As New F_KoumuAyumiL, t As Windows.Forms.Timer = Answer(path, button)
-            frm.ExecMode = F_KoumuAyumiL.起動モード.通知表
+            frm.ExecMode = mode
             frm.Show()
             Dim m As Reflection.MethodInfo = GetType(F_KoumuAyumiL).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             m.Invoke(frm, If(m.GetParameters().Length = 0, Nothing, New Object() {Nothing, EventArgs.Empty}))
@@ -87,10 +89,10 @@ Public Class GradesExportJobTests
     End Sub
 
     ''' <summary>Runs the Excel button of the grades screen and returns the sheet written to the file.</summary>
-    Private Shared Function Export(ByVal s01 As String, ByVal ext As String, Optional ByVal method As String = "OnExcelButton") As ISheet
+    Private Shared Function Export(ByVal s01 As String, ByVal ext As String, Optional ByVal method As String = "OnExcelButton", Optional ByVal mode As F_KoumuAyumiL.起動モード = F_KoumuAyumiL.起動モード.通知表) As ISheet
         Setup(s01)
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ext)
-        Run(method, path)
+        Run(method, path, , mode)
         Return Book(path).GetSheetAt(0)
     End Function
 
@@ -175,6 +177,34 @@ Public Class GradesExportJobTests
         Using fs As New IO.FileStream(path, IO.FileMode.Create) : wb.Write(fs) : End Using
         Run("btnExcelRW_Click", path, "btnRead")
         Assert.Equal("A", db.Fill("SELECT Hyoka FROM D_AYUMI_HYOKA WHERE JidoId = '2026040101' AND Gaki = 2 AND SubjectCd = 1 AND KantenCd = 1100").Rows(0)(0).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub SidoMimenixTitlesEachSubjectOverItsMarks()
+        ' The record's subject names (F_SidoSubject) are kept S01 国語 ... S10 外国語.
+        Dim sh As ISheet = Export("4", ".xlsx", , F_KoumuAyumiL.起動モード.指導要録)
+        Assert.Equal({"国語", "社会", "A", "C", "B"}, {Cell(sh, "C6"), Cell(sh, "F6"), Cell(sh, "C8"), Cell(sh, "D8"), Cell(sh, "E8")})
+    End Sub
+
+    <Fact>
+    Public Sub SidoElvebexPutsTheRecordsMarksInThePupilsColumns()
+        Dim sh As ISheet = Export("5", ".xlsx", , F_KoumuAyumiL.起動モード.指導要録)
+        Assert.Equal({"知識・技能", "要録", "Ａ", "３", "Ｃ"}, {Cell(sh, "G7"), Cell(sh, "H6"), Cell(sh, "H7"), Cell(sh, "I7"), Cell(sh, "H8")})
+    End Sub
+
+    <Fact>
+    Public Sub SidoPrintDrawsTheStampBoxesOnALandscapePage()
+        Dim db As clsDB = Setup("1")
+        db.Execute("INSERT INTO M_PRINT_DEFAULT (TeacherId, Title, S01, S02, S03, S04) VALUES ('101', 'KeninSido', '3', '校長', '教頭', '担任')")
+        DBGlobal.Login(db, "101")
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "gradesprint_" & Guid.NewGuid().ToString("N"))
+        FarPoint.Win.Spread.FpSpread.PrintOutputFolder = folder
+        Run("btnPrintIchiran_Click", "", , F_KoumuAyumiL.起動モード.指導要録)
+        Using bmp As New System.Drawing.Bitmap(IO.Directory.GetFiles(folder, "*_p1.png").Single())
+            ' Three boxes of 60 end at x = 1112 (KENIN_X_A4_U + 60), from y = 10 to 90.
+            Assert.True(bmp.Width > bmp.Height)
+            Assert.Equal({True, True, True}, {bmp.GetPixel(1112, 50).GetBrightness() < 0.3, bmp.GetPixel(932, 50).GetBrightness() < 0.3, bmp.GetPixel(1000, 90).GetBrightness() < 0.3})
+        End Using
     End Sub
 
 End Class
