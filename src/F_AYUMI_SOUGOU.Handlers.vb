@@ -529,39 +529,11 @@ Partial Public Class F_AYUMI_SOUGOU
 
 #Region "スプレッドイベント"
 
-    Private Sub FpSpread1_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles FpSpread1.Enter
+    ''' <summary>Entering a grid or a cell, editing, or starting an edit updates the character guide of that grid.</summary>
+    Private Sub FpSpread_Meyasu(ByVal sender As Object, ByVal e As EventArgs) Handles FpSpread1.Enter, FpSpread1.EnterCell, FpSpread1.EditChange,
+                                                                                   FpSpread3.Enter, FpSpread3.EnterCell, FpSpread3.EditChange, FpSpread3.EditModeOn
         If _LoadFlag Then Return
-        SetMeyasu(FpSpread1)
-    End Sub
-
-    Private Sub FpSpread3_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles FpSpread3.Enter
-        If _LoadFlag Then Return
-        SetMeyasu(FpSpread3)
-    End Sub
-
-    Private Sub FpSpread1_EnterCell(ByVal sender As Object, ByVal e As EnterCellEventArgs) Handles FpSpread1.EnterCell
-        If _LoadFlag Then Return
-        SetMeyasu(FpSpread1)
-    End Sub
-
-    Private Sub FpSpread3_EnterCell(ByVal sender As Object, ByVal e As EnterCellEventArgs) Handles FpSpread3.EnterCell
-        If _LoadFlag Then Return
-        SetMeyasu(FpSpread3)
-    End Sub
-
-    Private Sub FpSpread1_EditChange(ByVal sender As Object, ByVal e As EditorNotifyEventArgs) Handles FpSpread1.EditChange
-        If _LoadFlag Then Return
-        SetMeyasu(FpSpread1)
-    End Sub
-
-    Private Sub FpSpread3_EditChange(ByVal sender As Object, ByVal e As EditorNotifyEventArgs) Handles FpSpread3.EditChange
-        If _LoadFlag Then Return
-        SetMeyasu(FpSpread3)
-    End Sub
-
-    Private Sub FpSpread3_EditModeOn(ByVal sender As Object, ByVal e As EventArgs) Handles FpSpread3.EditModeOn
-        If _LoadFlag Then Return
-        SetMeyasu(FpSpread3)
+        SetMeyasu(CType(sender, ComSpread.ComSpread))
     End Sub
 
     ''' <summary>The row left (its edit already in the cell) goes into the class data.</summary>
