@@ -381,25 +381,25 @@ Partial Public Class F_KoumuAyumiL
                                 OldSubjNm = sys.SubjectNm
                             Else
                                 Select Case skn.SubjectCd
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_KOKUGO)
+                                    Case InputCharTypeExtend.ToID(教科コード.国語)
                                         OldSubjNm = tps.S01
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_SANSUU)
+                                    Case InputCharTypeExtend.ToID(教科コード.社会)
                                         OldSubjNm = tps.S02
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_RIKA)
+                                    Case InputCharTypeExtend.ToID(教科コード.算数)
                                         OldSubjNm = tps.S03
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_SYAKAI)
+                                    Case InputCharTypeExtend.ToID(教科コード.理科)
                                         OldSubjNm = tps.S04
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_NIHONNGO_SUISEI)
+                                    Case InputCharTypeExtend.ToID(教科コード.生活)
                                         OldSubjNm = tps.S05
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_SEKAI)
+                                    Case InputCharTypeExtend.ToID(教科コード.音楽)
                                         OldSubjNm = tps.S06
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_KIKATUYOUIKU)
+                                    Case InputCharTypeExtend.ToID(教科コード.図画工作)
                                         OldSubjNm = tps.S07
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_TEKIOUSIDOU)
+                                    Case InputCharTypeExtend.ToID(教科コード.家庭)
                                         OldSubjNm = tps.S08
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_GAIKOKUGO)
+                                    Case InputCharTypeExtend.ToID(教科コード.体育)
                                         OldSubjNm = tps.S09
-                                    Case InputCharTypeExtend.ToID(教科コード.CS_SUBJECT_CODE_GAKKATU)
+                                    Case InputCharTypeExtend.ToID(教科コード.外国語)
                                         OldSubjNm = tps.S10
                                 End Select
                             End If

@@ -76,6 +76,41 @@ Public Class AyumiJobTests
         End Using
     End Sub
 
+    ''' <summary>A key typed on the grid itself, as when no editor is open (after a combo took the focus).</summary>
+    Private Shared Sub Type(ByVal frm As F_KoumuAyumiL, ByVal row As Integer, ByVal col As Integer, ByVal k As Keys, ByVal ch As Char)
+        Grid(frm).ActiveSheet.SetActiveCell(row, col)
+        Grid(frm).StopEdit(True)
+        For Each m As Object() In {New Object() {"OnKeyDown", New KeyEventArgs(k)}, New Object() {"OnKeyPress", New KeyPressEventArgs(ch)}}
+            GetType(Control).GetMethod(CStr(m(0)), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Grid(frm), {m(1)})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheKeyThatOpensTheEditorFollowsTheScreensRules()
+        Setup()
+        Using frm As F_KoumuAyumiL = Open(F_KoumuAyumiL.起動モード.通知表)
+            Dim s = Grid(frm).ActiveSheet
+            Type(frm, 3, 3, Keys.A, "a"c)
+            Assert.Equal({"A", "4"}, {s.Cells(3, 3).Text, s.ActiveColumnIndex.ToString()})
+            Type(frm, 3, 4, Keys.D, "d"c)
+            Assert.Equal({"", "4"}, {s.Cells(3, 4).Text, s.ActiveColumnIndex.ToString()})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CumulativeRecordOfAFourthGradeHeadsEveryBlockWithAGradedSubject()
+        Dim db As clsDB = Setup()
+        db.Execute("UPDATE M_CLASS SET Nen = 4")
+        DBGlobal.Login(db, TEACHER)
+        ComShare.GL.clsGlobal.G_Nen = 4
+        Using frm As F_KoumuAyumiL = Open(F_KoumuAyumiL.起動モード.指導要録)
+            Dim s = Grid(frm).ActiveSheet
+            ' Blocks of three viewpoints and a grade from column 3; the totals (A B C) follow 体育, no 外国語活動 block.
+            Dim heads As String() = Enumerable.Range(0, 8).Select(Function(i) s.Cells(0, 3 + 4 * i).Text).ToArray()
+            Assert.Equal({"国語", "社会", "算数", "理科", "音楽", "図画工作", "体育", "A"}, heads)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TypedMarksAreSavedAndShownOnReopening()
         Dim db As clsDB = Setup()

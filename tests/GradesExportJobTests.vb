@@ -46,7 +46,7 @@ Public Class GradesExportJobTests
 
     ''' <summary>Answers the modal dialogs as a user would: ticks 国語 and presses OK on the settings dialog,
     ''' types the path into the save (or open) dialog and presses its button, closes messages.</summary>
-    Private Shared Function Answer(ByVal path As String, Optional ByVal button As String = "btnOK") As Windows.Forms.Timer
+    Private Shared Function Answer(ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal subject As String = "chkSubjectCd1") As Windows.Forms.Timer
         Dim t As New Windows.Forms.Timer With {.Interval = 150}
         Dim done As New HashSet(Of System.Windows.Forms.Form)
         AddHandler t.Tick,
@@ -63,7 +63,7 @@ Public Class GradesExportJobTests
                     All(fd).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                 ElseIf sub1 IsNot Nothing Then
                     done.Add(sub1)
-                    Dim chk As Control = sub1.Controls.Find("chkSubjectCd1", True).FirstOrDefault()
+                    Dim chk As Control = sub1.Controls.Find(subject, True).FirstOrDefault()
                     If chk IsNot Nothing AndAlso chk.Visible AndAlso chk.Enabled Then CType(chk, CheckBox).Checked = True
                     Dim ok As Control = sub1.Controls.Find(button, True)(0)
                     ' Clicked after the tick returns, so the timer goes on answering the dialogs the click opens.
@@ -79,8 +79,8 @@ Public Class GradesExportJobTests
     End Function
 
     ''' <summary>Runs a button's method of the grades screen with its dialogs answered (the file named by path).</summary>
-    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal mode As F_KoumuAyumiL.起動モード = F_KoumuAyumiL.起動モード.通知表)
-        Using frm As New F_KoumuAyumiL, t As Windows.Forms.Timer = Answer(path, button)
+    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal mode As F_KoumuAyumiL.起動モード = F_KoumuAyumiL.起動モード.通知表, Optional ByVal subject As String = "chkSubjectCd1")
+        Using frm As New F_KoumuAyumiL, t As Windows.Forms.Timer = Answer(path, button, subject)
             frm.ExecMode = mode
             frm.Show()
             Dim m As Reflection.MethodInfo = GetType(F_KoumuAyumiL).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
@@ -168,6 +168,8 @@ Public Class GradesExportJobTests
     <Fact>
     Public Sub TakenOutGradesEditedInTheWorkbookAreReadBack()
         Dim db As clsDB = Setup("1")
+        ' An empty grade as the screen stores it (0): read back empty, it is not a change.
+        db.Execute("INSERT INTO D_AYUMI_HYOTEI (JidoId, Gaki, SubjectCd, Hyotei) VALUES ('2026040103', 2, 1, 0)")
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ".xlsx")
         Run("btnExcelRW_Click", path, "btnWrite")
         ' Row 4 is the first pupil; D is 国語 知識・技能, G its grade.
@@ -177,6 +179,7 @@ Public Class GradesExportJobTests
         Using fs As New IO.FileStream(path, IO.FileMode.Create) : wb.Write(fs) : End Using
         Run("btnExcelRW_Click", path, "btnRead")
         Assert.Equal("A", db.Fill("SELECT Hyoka FROM D_AYUMI_HYOKA WHERE JidoId = '2026040101' AND Gaki = 2 AND SubjectCd = 1 AND KantenCd = 1100").Rows(0)(0).ToString())
+        Assert.Equal(0L, CLng(db.Fill("SELECT Hyotei FROM D_AYUMI_HYOTEI WHERE JidoId = '2026040103' AND Gaki = 2 AND SubjectCd = 1").Rows(0)(0)))
     End Sub
 
     <Fact>
@@ -184,6 +187,20 @@ Public Class GradesExportJobTests
         ' The record's subject names (F_SidoSubject) are kept S01 国語 ... S10 外国語.
         Dim sh As ISheet = Export("4", ".xlsx", , F_KoumuAyumiL.起動モード.指導要録)
         Assert.Equal({"国語", "社会", "A", "C", "B"}, {Cell(sh, "C6"), Cell(sh, "F6"), Cell(sh, "C8"), Cell(sh, "D8"), Cell(sh, "E8")})
+    End Sub
+
+    <Fact>
+    Public Sub SidoC4AndElvebexHeadTheMarksOf社会With社会()
+        For Each s01 As String In {"1", "5"}
+            Dim db As clsDB = Setup(s01)
+            db.Execute("INSERT INTO D_SIDO_HYOKA (JidoId, Gaki, SubjectCd, KantenCd, Hyoka) VALUES ('2026040101', 2, 2, 11, 'B')")
+            Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Run("OnExcelButton", path, , F_KoumuAyumiL.起動モード.指導要録, "chkSubjectCd2")
+            Dim sh As ISheet = Book(path).GetSheetAt(0)
+            ' C4th: 社会 alone ticked, its block from F; Elvebex: every subject, 社会 after the three rows of 国語.
+            Dim cells As String() = If(s01 = "1", {"F1", "F3"}, {"F10", "H10"})
+            Assert.Equal({"社会", If(s01 = "1", "B", "Ｂ")}, {Cell(sh, cells(0)), Cell(sh, cells(1))})
+        Next
     End Sub
 
     <Fact>

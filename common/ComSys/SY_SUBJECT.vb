@@ -10,6 +10,11 @@ Namespace ComSys
         ''' <summary>Lowest and highest grade (年) the subject is taught in.</summary>
         Public Property NenFrom As Integer
         Public Property NenTo As Integer
+
+        ''' <summary>The name, as a list filled with the entries themselves shows them (F_PrintSetteiMimenixAyumi).</summary>
+        Public Overrides Function ToString() As String
+            Return SubjectNm
+        End Function
     End Class
 
     Public Class LIST_SY_SUBJECT
@@ -43,11 +48,13 @@ Namespace ComSys
 
         ''' <summary>
         ''' The subjects graded by viewpoints (TestFlg = 1) in master order; with nen = -1 those of
-        ''' every grade, otherwise those taught in that grade. blnTest = False gives every subject.
+        ''' every grade, otherwise those taught in that grade. blnTest = False (the callers that
+        ''' carry a grade's subjects) gives the same graded subjects: a subject with no grades
+        ''' (外国語活動) is never a block of the grades screens or their exports.
         ''' </summary>
         Public Function GetTestSubject(ByVal blnTest As Boolean, ByVal nen As Integer) As ComDB.MyLList(Of SY_SUBJECT)
             Return New ComDB.MyLList(Of SY_SUBJECT)(LIST.Where(
-                Function(s) (Not blnTest OrElse s.TestFlg = 1) AndAlso (nen = -1 OrElse (s.NenFrom <= nen AndAlso nen <= s.NenTo))))
+                Function(s) s.TestFlg = 1 AndAlso (nen = -1 OrElse (s.NenFrom <= nen AndAlso nen <= s.NenTo))))
         End Function
 
         ''' <summary>The graded subjects taught in the grade (the subjects a school-affairs export carries).</summary>

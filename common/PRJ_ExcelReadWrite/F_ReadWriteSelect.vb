@@ -223,7 +223,8 @@ Namespace PRJ_ExcelReadWrite
         ''' <summary>
         ''' Puts a read value into the pupil's record in P_CL; True when it changed the record. A
         ''' confirmed report-card value is left as it is; an evaluation is stored as a half-width
-        ''' capital letter, a grade as a number (empty or not a number = none).
+        ''' capital letter, a grade as a number (empty or not a number = none; a grade with no value, 0 or
+        ''' -1, read back empty is unchanged).
         ''' </summary>
         Private Function SetValue(ByVal jidoId As String, ByVal key As String, ByVal value As String) As Boolean
             Dim p As String() = key.Split(":"c)
@@ -254,7 +255,7 @@ Namespace PRJ_ExcelReadWrite
                     Else
                         Dim r As ComClass.JD_AYUMI_HYOTEI = P_CL.L_JD_AYUMI_HYOTEI.FindData(jidoId, P_Gaki, CInt(p(1)))
                         Dim v As Integer = HyoteiValue(value)
-                        If r.KakuteiFlg = 1 OrElse r.Hyotei = v Then Return False
+                        If r.KakuteiFlg = 1 OrElse HyoteiText(r.Hyotei) = HyoteiText(v) Then Return False
                         r.JidoId = jidoId
                         r.Gaki = P_Gaki
                         r.SubjectCd = CInt(p(1))
@@ -275,7 +276,7 @@ Namespace PRJ_ExcelReadWrite
                     Else
                         Dim r As ComClass.JD_SIDO_HYOTEI = P_CL.L_JD_SIDO_HYOTEI.FindData(jidoId, P_Gaki, CInt(p(1)))
                         Dim v As Integer = HyoteiValue(value)
-                        If r.Hyotei = v Then Return False
+                        If HyoteiText(r.Hyotei) = HyoteiText(v) Then Return False
                         r.JidoId = jidoId
                         r.Gaki = P_Gaki
                         r.SubjectCd = CInt(p(1))

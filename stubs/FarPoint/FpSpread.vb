@@ -1107,10 +1107,26 @@ Namespace FarPoint.Win.Spread
             If cell Is Nothing OrElse cell.Locked Then Return
             If TypeOf cell.CellType Is CheckBoxCellType Then
                 If e.KeyChar = " "c Then ToggleCheck(s.ActiveRowIndex, s.ActiveColumnIndex)
-            ElseIf Not Char.IsControl(e.KeyChar) Then
-                StartEdit(e.KeyChar.ToString())
+            ElseIf Not Char.IsControl(e.KeyChar) AndAlso StartEdit(Nothing) Then
+                ' The key that opens the editor goes through the editor's KeyDown and KeyPress as
+                ' every later key does; unless a handler takes it, its text replaces the cell's.
+                Dim ed As Control = _editor
+                Dim kd As New KeyEventArgs(_lastKeyData)
+                OnEditingControlKeyDown(kd)
+                If Not kd.SuppressKeyPress Then
+                    Dim kp As New KeyPressEventArgs(e.KeyChar)
+                    OnEditingControlKeyPress(kp)
+                    If Not kp.Handled AndAlso _editor Is ed AndAlso TypeOf ed Is TextBox Then SetEditorText(e.KeyChar.ToString())
+                End If
             End If
             e.Handled = True
+        End Sub
+
+        Private _lastKeyData As Keys
+
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            _lastKeyData = e.KeyData
+            MyBase.OnKeyDown(e)
         End Sub
 
         Private Sub ToggleCheck(r As Integer, c As Integer)

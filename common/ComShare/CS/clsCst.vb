@@ -47,19 +47,6 @@ Namespace ComShare.CS
             数学 = 算数
             保健体育 = 体育
             英語１ = 外国語
-            CS_SUBJECT_CODE_KOKUGO = 国語
-            CS_SUBJECT_CODE_SANSUU = 算数
-            CS_SUBJECT_CODE_RIKA = 理科
-            CS_SUBJECT_CODE_SYAKAI = 社会
-            CS_SUBJECT_CODE_GAIKOKUGO = 外国語
-            CS_SUBJECT_CODE_GAKKATU = 学活
-
-            ' Subjects of other school kinds: no primary-school subject has these codes.
-            英語２ = 21
-            CS_SUBJECT_CODE_NIHONNGO_SUISEI = 22
-            CS_SUBJECT_CODE_SEKAI = 23
-            CS_SUBJECT_CODE_KIKATUYOUIKU = 24
-            CS_SUBJECT_CODE_TEKIOUSIDOU = 25
 
             ' The ten subjects in the order of the F_SidoSubject slots S01 to S10 (no Ｊ).
             Ａ = 国語
