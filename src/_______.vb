@@ -185,6 +185,11 @@ Public Class 連携データ出力
         Next
 
 
+        ' The shared template heads A14:B14 for the special-activities list; this export heads its own A to C.
+        xls.SetValue(14, 1, "連携番号")
+        xls.SetValue(14, 2, "番号")
+        xls.SetValue(14, 3, "氏名")
+
         '行動の記録
         Dim r As Integer = 15
 

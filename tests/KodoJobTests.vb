@@ -99,10 +99,21 @@ Public Class KodoJobTests
     <Fact>
     Public Sub TeCompassExportLeavesTheTransferredPupilOut()
         Dim sh As ISheet = Export("11", ".xlsx")
-        Assert.Equal({"基本的な生活習慣", "健康・体力の向上", "自主・自律"}, Row(sh, 13, 3, 5))
+        Assert.Equal({"連携番号", "番号", "氏名", "基本的な生活習慣", "健康・体力の向上", "自主・自律"}, Row(sh, 13, 0, 5))
         Assert.Equal({"R501", "1", "井上 陽太", "○", "", "○"}, Row(sh, 14, 0, 5))
         Assert.Equal({"R503", "3", "中村 葵", "", "", "○"}, Row(sh, 15, 0, 5))
         Assert.Equal("", If(sh.GetRow(16)?.GetCell(0)?.ToString(), ""))
+    End Sub
+
+    <Fact>
+    Public Sub TheGridOpensNoEditorOfItsOwnAndAKeyMarksTheStoredRecord()
+        Using menu As New PRJ_KoumuRenkei.F_KoumuMenu, f As PRJ_JidouKatsudo.F_JIDOU_KATSUDOI = Open("1", menu)
+            f.grdKodo.CurrentCell = f.grdKodo.Rows(2).Cells(3)
+            ' Mono's grid begins an edit of its own on a double-click or a key.
+            Assert.False(f.grdKodo.BeginEdit(True))
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.grdKodo, {New KeyPressEventArgs("q"c)})
+            Assert.Equal({"○", "○"}, {CStr(f.grdKodo.CurrentCell.Value), f.C_CL.L_JD_INFO.FindData(9, "J3").Kodo(2)})
+        End Using
     End Sub
 
     <Fact>

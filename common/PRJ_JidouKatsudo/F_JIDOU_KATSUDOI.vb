@@ -38,7 +38,9 @@ Namespace PRJ_JidouKatsudo
                                              .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False, .RowHeadersVisible = False,
                                              .SelectionMode = DataGridViewSelectionMode.CellSelect, .BackgroundColor = Color.White,
                                              .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing,
-                                             .ColumnHeadersHeight = 60, .EditMode = DataGridViewEditMode.EditProgrammatically}
+                                             .ColumnHeadersHeight = 60, .EditMode = DataGridViewEditMode.EditProgrammatically, .ReadOnly = True}
+            ' Read-only as well: under Mono the grid opens a cell editor on a double-click or a key even
+            ' when editing is programmatic. Only SetKodo changes a cell.
             grdKodo.Columns.Add("colNo", "番号")
             grdKodo.Columns.Add("colName", "氏名")
             grdKodo.Columns(0).Width = 46
