@@ -65,6 +65,24 @@ Public Class SeikatuJobTests
     End Sub
 
     <Fact>
+    Public Sub ATeacherWithNoStoredSymbolsGetsTheProgramsOwn()
+        Dim db As clsDB = Setup()
+        DBGlobal.Login(db, TEACHER)
+        Using frm As New F_KoumuSeikatu
+            frm.Show()
+            Dim spr As SeikatuMainSpread = Field(Of SeikatuMainSpread)(frm, "sprData")
+            Dim row As Integer = Enumerable.Range(2, spr.ActiveSheet.RowCount - 2).First(Function(r) Equals(spr.ActiveSheet.Cells(r, 1).Tag, 9))
+            spr.ActiveSheet.SetActiveCell(row, 3)
+            GetType(FarPoint.Win.Spread.FpSpread).GetMethod("OnEditingControlKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(spr, {New Windows.Forms.KeyPressEventArgs("z"c)})
+            Assert.Equal("◎", spr.ActiveSheet.Cells(row, 3).Text)
+        End Using
+        Using dlg As New F_SeikatsuInputAll
+            dlg.Show()
+            Assert.Equal({"◎", "〇", "△"}, Field(Of Windows.Forms.ComboBox)(dlg, "cmbHyoka").Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MarksSetForAllAreCountedSavedAndShownAgain()
         Dim db As clsDB = Setup()
         Using frm As New F_KoumuSeikatu

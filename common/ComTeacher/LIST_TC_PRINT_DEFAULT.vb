@@ -62,12 +62,14 @@ Namespace ComTeacher
 
         ''' <summary>
         ''' The row of the school-life screen (rating symbols S01-S03 and S11-S13, options S04-S07).
-        ''' It is added to the list when missing, with an empty TeacherId until it is first stored.
+        ''' It is added to the list when missing, with an empty TeacherId until it is first stored,
+        ''' and with the program's symbols ◎ 〇 △ (those F_PrintSetteiSeikatu shows when none is stored).
         ''' </summary>
         Public Function 校務支援生活のようす評価記号() As TC_PRINT_DEFAULT
             Dim d As TC_PRINT_DEFAULT = FindData(TITLE_SEIKATSU)
             If String.IsNullOrEmpty(d.Title) Then
                 d.Title = TITLE_SEIKATSU
+                d.S01 = "◎" : d.S02 = "〇" : d.S03 = "△"
                 LIST.Add(d)
             End If
             Return d
