@@ -387,9 +387,12 @@ Partial Public Class F_AYUMI_SOUGOU
         End If
     End Sub
 
-    ''' <summary>One row of the term view into the pupil's record of term G_Gaki.</summary>
+    ''' <summary>
+    ''' One row of the term view into the pupil's record of term G_Gaki. In the year view the term
+    ''' grid is hidden but keeps the last term's rows: they are not the year's (SetJD_INFO_Nenkan).
+    ''' </summary>
     Private Sub SetJD_INFO_Gaki(ByVal row As Integer)
-        If row <= ROW_Title3 OrElse row >= FpSpread1_Sheet1.RowCount Then Exit Sub
+        If G_Gaki = 9 OrElse row <= ROW_Title3 OrElse row >= FpSpread1_Sheet1.RowCount Then Exit Sub
         Dim tag As Object = FpSpread1_Sheet1.Cells(row, COL_JidoNm).Tag
         If tag Is Nothing Then Exit Sub
         Dim jidoId As String = tag.ToString()

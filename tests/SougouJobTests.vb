@@ -97,6 +97,25 @@ Public Class SougouJobTests
     End Sub
 
     <Fact>
+    Public Sub TermChoicesStayInTheirTermWhenTheYearIsChosen()
+        NewDatabase()
+        Dim f As F_AYUMI_SOUGOU = Open()
+        Try
+            Dim grid As ComSpread.ComSpread = DirectCast(Member(f, "FpSpread1"), ComSpread.ComSpread)
+            grid.ActiveSheet.SetActiveCell(ROW, 2)
+            f.cmbGaki.SelectedValue = 9
+            ' The hidden term grid loses the focus after the switch.
+            GetType(Control).GetMethod("OnValidating", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New System.ComponentModel.CancelEventArgs()})
+            Assert.True(CBool(GetType(F_AYUMI_SOUGOU).GetMethod("ProcExecute", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)))
+            Assert.Equal(0L, CLng(ComDB.DBGlobal.G_DB.Fill("SELECT COUNT(*) FROM D_JIDO_INFO WHERE Gaki = 9 AND Gkatsu <> ''").Rows(0)(0)))
+            Assert.Equal("委員", Stored("Gkatsu"))
+        Finally
+            f.Close()
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExcelListWritesTheTermsActivitiesCommentAndStampBoxes()
         NewDatabase()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "sougou_" & Guid.NewGuid().ToString("N") & ".xlsx")
