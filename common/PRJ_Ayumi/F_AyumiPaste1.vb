@@ -51,6 +51,7 @@ Namespace PRJ_Ayumi
             pnlBottom.Location = New Point(4, 345)
             pnlBottom.Size = New Size(420, 63)
             btnOK.Caption = "貼り付け"
+            btnOK.Size = New Size(110, 33)
             btnOK.Location = New Point(85, 15)
             btnClose.Location = New Point(225, 15)
             Me.Controls.Add(pnlFnc)

@@ -69,6 +69,7 @@ Namespace PRJ_Ayumi
             pnlBottom.Location = New Point(4, 265)
             pnlBottom.Size = New Size(440, 63)
             btnOK.Caption = "貼り付け"
+            btnOK.Size = New Size(110, 33)
             btnOK.Location = New Point(95, 15)
             btnClose.Location = New Point(235, 15)
             Me.Controls.Add(pnlFnc)

@@ -51,6 +51,7 @@ Namespace PRJ_Ayumi
             pnlBottom.Location = New Point(4, 335)
             pnlBottom.Size = New Size(420, 63)
             btnOK.Caption = "Excel出力"
+            btnOK.Size = New Size(110, 33)
             btnOK.ImageName = "B_Excel出力"
             btnOK.Location = New Point(85, 15)
             btnClose.Location = New Point(225, 15)

@@ -48,6 +48,7 @@ Namespace PRJ_MimamoriNote
             pnlBottom.Location = New Point(4, 390)
             pnlBottom.Size = New Size(592, 63)
             btnOK.Location = New Point(170, 15)
+            btnOK.Size = New Size(110, 33)
             btnClose.Location = New Point(310, 15)
             ClientSize = New Size(600, 456)
             TitleString = "みまもりノート"

@@ -23,8 +23,9 @@ Namespace ComControl
             Me.ClientSize = New Size(370, 180)
             pnlBottom = New Panel With {.Name = "pnlBottom", .Location = New Point(4, 113), .Size = New Size(362, 63),
                                         .BackColor = Color.FromArgb(236, 232, 220)}
+            ' OK is a small button (60 wide): F_KoumuIdUnRegist puts its 閉じる 63 to the right of it.
             btnOK = New ComHimaButton With {.Name = "btnOK", .ImageName = "B_OK", .Caption = "OK",
-                                            .Location = New Point(60, 14), .Size = New Size(110, 33)}
+                                            .Location = New Point(60, 14), .Size = New Size(60, 33)}
             btnClose = New ComHimaButton With {.Name = "btnClose", .ImageName = "B_閉じる", .Caption = "閉じる",
                                                .Location = New Point(190, 14), .Size = New Size(110, 33)}
             pnlBottom.Controls.Add(btnOK)
