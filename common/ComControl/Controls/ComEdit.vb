@@ -113,6 +113,12 @@ Namespace ComControl
             MyBase.OnLeave(e)
         End Sub
 
+        ''' <summary>A click right of a full-width character leaves Mono's caret past the end (a key then fails): it goes to the end.</summary>
+        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            If SelectionStart > TextLength Then SelectionStart = TextLength
+            MyBase.OnMouseUp(e)
+        End Sub
+
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             If LengthAsByte AndAlso MaxLength > 0 AndAlso Not Char.IsControl(e.KeyChar) Then
                 Dim rest As String = Text.Remove(SelectionStart, SelectionLength)
