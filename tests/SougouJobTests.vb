@@ -81,14 +81,14 @@ Public Class SougouJobTests
         NewDatabase()
         Dim f As F_AYUMI_SOUGOU = Open()
         Try
-            Dim grid As ComSpread.ComSpread = DirectCast(Member(f, "FpSpread1"), ComSpread.ComSpread)
+            Dim grid As ComSpread.ComSpread = SougouTests.Grid(f, "FpSpread1")
             grid.ActiveSheet.SetActiveCell(ROW, 2)
             grid.StartEdit(Nothing)
             Dim chk As CheckBox = DirectCast(Member(f, "chkDisp"), CheckBox)
             chk.Checked = True
             Assert.Equal("委員", grid.ActiveSheet.Cells(ROW, 2).Text)
             chk.Checked = False
-            Assert.True(CBool(GetType(F_AYUMI_SOUGOU).GetMethod("ProcExecute", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)))
+            Assert.True(SougouTests.Save(f))
             Assert.Equal("委員", Stored("Gkatsu"))
         Finally
             f.Close()
@@ -101,12 +101,12 @@ Public Class SougouJobTests
         NewDatabase()
         Dim f As F_AYUMI_SOUGOU = Open()
         Try
-            Dim grid As ComSpread.ComSpread = DirectCast(Member(f, "FpSpread1"), ComSpread.ComSpread)
+            Dim grid As ComSpread.ComSpread = SougouTests.Grid(f, "FpSpread1")
             grid.ActiveSheet.SetActiveCell(ROW, 2)
             f.cmbGaki.SelectedValue = 9
             ' The hidden term grid loses the focus after the switch.
             GetType(Control).GetMethod("OnValidating", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {New System.ComponentModel.CancelEventArgs()})
-            Assert.True(CBool(GetType(F_AYUMI_SOUGOU).GetMethod("ProcExecute", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)))
+            Assert.True(SougouTests.Save(f))
             Assert.Equal(0L, CLng(ComDB.DBGlobal.G_DB.Fill("SELECT COUNT(*) FROM D_JIDO_INFO WHERE Gaki = 9 AND Gkatsu <> ''").Rows(0)(0)))
             Assert.Equal("委員", Stored("Gkatsu"))
         Finally

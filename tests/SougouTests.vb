@@ -46,11 +46,11 @@ Public Class SougouTests
         Return f
     End Function
 
-    Private Shared Function Grid(ByVal f As F_AYUMI_SOUGOU, ByVal name As String) As ComSpread.ComSpread
+    Friend Shared Function Grid(ByVal f As F_AYUMI_SOUGOU, ByVal name As String) As ComSpread.ComSpread
         Return DirectCast(GetType(F_AYUMI_SOUGOU).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f), ComSpread.ComSpread)
     End Function
 
-    Private Shared Function Save(ByVal f As F_AYUMI_SOUGOU) As Boolean
+    Friend Shared Function Save(ByVal f As F_AYUMI_SOUGOU) As Boolean
         Return CBool(GetType(F_AYUMI_SOUGOU).GetMethod("ProcExecute", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing))
     End Function
 
