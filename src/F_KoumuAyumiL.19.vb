@@ -740,12 +740,12 @@ Partial Public Class F_KoumuAyumiL
                                         Case 教科コード.国語.ToID
                                             XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBKEY_SE)).Value = K_KoCd
                                             XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBNAME_SE)).Value = cE.S01
-                                        Case 教科コード.算数.ToID
-                                            XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBKEY_SE)).Value = K_SyCd
-                                            XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBNAME_SE)).Value = cE.S03
                                         Case 教科コード.社会.ToID
-                                            XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBKEY_SE)).Value = K_SaCd
+                                            XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBKEY_SE)).Value = K_SyCd
                                             XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBNAME_SE)).Value = cE.S02
+                                        Case 教科コード.算数.ToID
+                                            XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBKEY_SE)).Value = K_SaCd
+                                            XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBNAME_SE)).Value = cE.S03
                                         Case 教科コード.理科.ToID
                                             XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBKEY_SE)).Value = K_RiCd
                                             XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SUBNAME_SE)).Value = cE.S04
@@ -802,12 +802,12 @@ Partial Public Class F_KoumuAyumiL
                                             Case CInt(教科コード.国語.ToID)
                                                 XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubKey_K)).Value = K_KoCd
                                                 XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubNm_K)).Value = cE.S01
-                                            Case CInt(教科コード.算数.ToID)
-                                                XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubKey_K)).Value = K_SyCd
-                                                XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubNm_K)).Value = cE.S03
                                             Case CInt(教科コード.社会.ToID)
-                                                XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubKey_K)).Value = K_SaCd
+                                                XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubKey_K)).Value = K_SyCd
                                                 XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubNm_K)).Value = cE.S02
+                                            Case CInt(教科コード.算数.ToID)
+                                                XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubKey_K)).Value = K_SaCd
+                                                XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubNm_K)).Value = cE.S03
                                             Case CInt(教科コード.理科.ToID)
                                                 XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubKey_K)).Value = K_RiCd
                                                 XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt, E_COL_SubNm_K)).Value = cE.S04

@@ -44,9 +44,10 @@ Public Class GradesExportJobTests
         Return "/work/main/stubs/SampleData/sample.sql"
     End Function
 
-    ''' <summary>Answers the modal dialogs as a user would: ticks 国語 and presses OK on the settings dialog,
+    ''' <summary>Answers the modal dialogs as a user would: ticks 国語 (or the named check or radio box) and
+    ''' picks the named item of the subject list, if any, and presses OK on the settings dialog,
     ''' types the path into the save (or open) dialog and presses its button, closes messages.</summary>
-    Private Shared Function Answer(ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal subject As String = "chkSubjectCd1") As Windows.Forms.Timer
+    Private Shared Function Answer(ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal subject As String = "chkSubjectCd1", Optional ByVal item As String = Nothing) As Windows.Forms.Timer
         Dim t As New Windows.Forms.Timer With {.Interval = 150}
         Dim done As New HashSet(Of System.Windows.Forms.Form)
         AddHandler t.Tick,
@@ -64,7 +65,9 @@ Public Class GradesExportJobTests
                 ElseIf sub1 IsNot Nothing Then
                     done.Add(sub1)
                     Dim chk As Control = sub1.Controls.Find(subject, True).FirstOrDefault()
-                    If chk IsNot Nothing AndAlso chk.Visible AndAlso chk.Enabled Then CType(chk, CheckBox).Checked = True
+                    If chk IsNot Nothing AndAlso chk.Visible AndAlso chk.Enabled Then CObj(chk).Checked = True
+                    Dim cmb As ComboBox = sub1.Controls.Find("cmbSubjectCd", True).OfType(Of ComboBox)().FirstOrDefault()
+                    If item IsNot Nothing Then cmb.SelectedIndex = cmb.FindStringExact(item)
                     Dim ok As Control = sub1.Controls.Find(button, True)(0)
                     ' Clicked after the tick returns, so the timer goes on answering the dialogs the click opens.
                     sub1.BeginInvoke(Sub() ok.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing).Invoke(ok, {EventArgs.Empty}))
@@ -79,8 +82,8 @@ Public Class GradesExportJobTests
     End Function
 
     ''' <summary>Runs a button's method of the grades screen with its dialogs answered (the file named by path).</summary>
-    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal mode As F_KoumuAyumiL.起動モード = F_KoumuAyumiL.起動モード.通知表, Optional ByVal subject As String = "chkSubjectCd1")
-        Using frm As New F_KoumuAyumiL, t As Windows.Forms.Timer = Answer(path, button, subject)
+    Private Shared Sub Run(ByVal method As String, ByVal path As String, Optional ByVal button As String = "btnOK", Optional ByVal mode As F_KoumuAyumiL.起動モード = F_KoumuAyumiL.起動モード.通知表, Optional ByVal subject As String = "chkSubjectCd1", Optional ByVal item As String = Nothing)
+        Using frm As New F_KoumuAyumiL, t As Windows.Forms.Timer = Answer(path, button, subject, item)
             frm.ExecMode = mode
             frm.Show()
             Dim m As Reflection.MethodInfo = GetType(F_KoumuAyumiL).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
@@ -207,6 +210,15 @@ Public Class GradesExportJobTests
     Public Sub SidoElvebexPutsTheRecordsMarksInThePupilsColumns()
         Dim sh As ISheet = Export("5", ".xlsx", , F_KoumuAyumiL.起動モード.指導要録)
         Assert.Equal({"知識・技能", "要録", "Ａ", "３", "Ｃ"}, {Cell(sh, "G7"), Cell(sh, "H6"), Cell(sh, "H7"), Cell(sh, "I7"), Cell(sh, "H8")})
+        ' Each subject's key stands in D beside its name in F (three viewpoint rows a subject).
+        Assert.Equal({"502", "国語", "504", "社会", "506", "算数"}, {Cell(sh, "D7"), Cell(sh, "F7"), Cell(sh, "D10"), Cell(sh, "F10"), Cell(sh, "D13"), Cell(sh, "F13")})
+        ' One subject a workbook (教科ごと): the key in F beside the name in G of each pupil's row.
+        For Each subject As String In {"社会", "算数"}
+            Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Run("OnExcelButton", path, , F_KoumuAyumiL.起動モード.指導要録, "rdbAll2", subject)
+            Dim one As ISheet = Book(path).GetSheetAt(0)
+            Assert.Equal({If(subject = "社会", "504", "506"), subject}, {Cell(one, "F2"), Cell(one, "G2")})
+        Next
     End Sub
 
     <Fact>
