@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports ComDB
 Imports PRJ_KoumuRenkei
 
-''' <summary>The findings screen's jobs beyond save and reload: an ending change for the chosen pupil, the C4th export's cells.</summary>
+''' <summary>The findings screen's jobs beyond save and reload: an ending change for the chosen pupil, undo and redo by the buttons, the C4th export's cells.</summary>
 Public Class SyokenJobTests
 
     Private Const CLASS_ID As String = "2026-0302"
@@ -57,6 +57,24 @@ Public Class SyokenJobTests
         Dim stored As DataTable = db.Fill("SELECT JidoId, Syoken FROM D_JIDO_INFO WHERE Gaki = 2 ORDER BY JidoId")
         Assert.Equal("係活動に取り組んだ。", stored.Rows(0)("Syoken").ToString())
         Assert.Equal("読書に親しみました。", stored.Rows(1)("Syoken").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub UndoAndRedoButtonsTakeBackAndMakeAgainTheTypedFinding()
+        Setup()
+        Using frm As F_SyokenKoumu = Open(F_SyokenKoumu.起動モード.指導要録)
+            Dim onClick As Reflection.MethodInfo = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            ' The grid keeps an editor open; the finding is typed into row 1 as into a new editor there.
+            Grid(frm).StopEdit(False)
+            Grid(frm).ActiveSheet.SetActiveCell(1, 5)
+            Grid(frm).StartEdit("係活動に取り組んだ。")
+            Grid(frm).StopEdit(True)
+            Assert.True(frm.btnUndo.Enabled)
+            onClick.Invoke(frm.btnUndo, {EventArgs.Empty})
+            Assert.Equal({"", "True"}, {Grid(frm).ActiveSheet.Cells(1, 5).Text, frm.btnRedo.Enabled.ToString()})
+            onClick.Invoke(frm.btnRedo, {EventArgs.Empty})
+            Assert.Equal("係活動に取り組んだ。", Grid(frm).ActiveSheet.Cells(1, 5).Text)
+        End Using
     End Sub
 
     <Fact>

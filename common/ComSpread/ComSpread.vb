@@ -370,6 +370,31 @@ Namespace ComSpread
             If TypeOf ActiveSheet.Cells(e.Row, e.Column).CellType Is CheckBoxCellType Then
                 RaiseEvent CustomCellCheckedChanged(Me, EventArgs.Empty)
             End If
+            AddScreenUndoStep()
+        End Sub
+
+        Private _undoing As Boolean
+        Private _stepAdded As Boolean
+
+        ''' <summary>
+        ''' Hands the user's change to the screen's undo history (the 元に戻す and やり直し buttons): the
+        ''' cells of one input or paste raise Change one by one, in one go, and make one step.
+        ''' </summary>
+        Private Sub AddScreenUndoStep()
+            Dim screen As ComControl.ComHimaFormB = TryCast(FindForm(), ComControl.ComHimaFormB)
+            If _undoing OrElse _stepAdded OrElse screen Is Nothing OrElse Not IsHandleCreated Then Return
+            _stepAdded = True
+            BeginInvoke(Sub() _stepAdded = False)
+            screen.AddUndoRedo(Me, Sub() PerformUndoRedo(SpreadActions.Undo), Sub() PerformUndoRedo(SpreadActions.Redo))
+        End Sub
+
+        Private Sub PerformUndoRedo(ByVal action As SpreadActions)
+            _undoing = True
+            Try
+                PerformAction(action)
+            Finally
+                _undoing = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnEditingControlKeyDown(e As KeyEventArgs)

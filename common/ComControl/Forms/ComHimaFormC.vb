@@ -32,10 +32,10 @@ Namespace ComControl
                                                 .Location = New Point(710, 12), .Size = New Size(130, 33), .Visible = False,
                                                 .Anchor = AnchorStyles.Top Or AnchorStyles.Right}
             btnUndo = New ComHimaButton With {.Name = "btnUndo", .ImageName = "B_元に戻す", .Caption = "元に戻す",
-                                              .Location = New Point(4, 4), .Size = New Size(94, 30), .Enabled = False}
+                                              .Location = New Point(2, 4), .Size = New Size(87, 15), .Enabled = False}
             btnRedo = New ComHimaButton With {.Name = "btnRedo", .ImageName = "B_やり直し", .Caption = "やり直し",
-                                              .Location = New Point(102, 4), .Size = New Size(94, 30), .Enabled = False}
-            pnlUndoRedo = New Panel With {.Name = "pnlUndoRedo", .Size = New Size(200, 38), .Visible = False,
+                                              .Location = New Point(2, 19), .Size = New Size(87, 15), .Enabled = False}
+            pnlUndoRedo = New Panel With {.Name = "pnlUndoRedo", .Size = New Size(91, 38), .Visible = False,
                                           .Anchor = AnchorStyles.Top Or AnchorStyles.Right}
             pnlUndoRedo.Controls.Add(btnUndo)
             pnlUndoRedo.Controls.Add(btnRedo)
@@ -159,11 +159,6 @@ Namespace ComControl
         Friend Overrides Sub OnUndoRedoChanged()
             btnUndo.Enabled = CanUndo
             btnRedo.Enabled = CanRedo
-        End Sub
-
-        Protected Overrides Sub OnResize(e As EventArgs)
-            MyBase.OnResize(e)
-            If pnlUndoRedo IsNot Nothing Then pnlUndoRedo.Location = New Point(ClientSize.Width - 208, TITLE_HEIGHT + 8)
         End Sub
 
         Private Sub btnUndo_Click(sender As Object, e As EventArgs) Handles btnUndo.Click

@@ -30,8 +30,23 @@ Namespace ComControl
             Me.MaximizeBox = False
             Me.MinimizeBox = False
             Me.ShowInTaskbar = False
-            Me.Font = New Font("MS UI Gothic", 9.0F)
+            ' The dialogs are designed at this font's scale (AutoScaleDimensions 7×13).
+            Me.Font = New Font("MS UI Gothic", 9.75F)
         End Sub
+
+        ''' <summary>
+        ''' The scale the designer measured the dialog's font at. Windows measured it 7×13; Mono
+        ''' measures the same text a pixel taller (7×14), so the height is read a pixel taller and
+        ''' the dialog keeps its designed size.
+        ''' </summary>
+        Public Shadows Property AutoScaleDimensions As SizeF
+            Get
+                Return MyBase.AutoScaleDimensions
+            End Get
+            Set(value As SizeF)
+                MyBase.AutoScaleDimensions = New SizeF(value.Width, value.Height + 1)
+            End Set
+        End Property
 
         ''' <summary>The dialog's title, drawn in the band and used as the window caption.</summary>
         Public Property TitleString As String

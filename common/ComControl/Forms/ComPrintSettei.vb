@@ -68,8 +68,8 @@ Namespace ComControl
                 cmbPaper.Items.Add(p.ToString())
             Next
             cmbPaper.SelectedIndex = 1
-            rdbTate = New RadioButton With {.Text = "縦", .Location = New Point(210, 10), .AutoSize = True}
-            rdbYoko = New RadioButton With {.Text = "横", .Location = New Point(260, 10), .AutoSize = True, .Checked = True}
+            rdbTate = New RadioButton With {.Text = "縦", .Location = New Point(210, 10), .Size = New Size(45, 20)}
+            rdbYoko = New RadioButton With {.Text = "横", .Location = New Point(260, 10), .Size = New Size(45, 20), .Checked = True}
             Dim lblScale As New Label With {.Text = "倍率(%)", .Location = New Point(12, 50), .AutoSize = True}
             numScale = New 倍率ボックス With {.Name = "numScale", .Location = New Point(90, 46), .Size = New Size(70, 20)}
             Dim lblTop As New Label With {.Text = "上余白", .Location = New Point(12, 86), .AutoSize = True}
