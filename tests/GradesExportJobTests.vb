@@ -66,8 +66,10 @@ Public Class GradesExportJobTests
                     done.Add(sub1)
                     Dim chk As Control = sub1.Controls.Find(subject, True).FirstOrDefault()
                     If chk IsNot Nothing AndAlso chk.Visible AndAlso chk.Enabled Then CObj(chk).Checked = True
-                    Dim cmb As ComboBox = sub1.Controls.Find("cmbSubjectCd", True).OfType(Of ComboBox)().FirstOrDefault()
-                    If item IsNot Nothing Then cmb.SelectedIndex = cmb.FindStringExact(item)
+                    If item IsNot Nothing Then
+                        Dim cmb As ComboBox = DirectCast(sub1.Controls.Find("cmbSubjectCd", True)(0), ComboBox)
+                        cmb.SelectedIndex = cmb.FindStringExact(item)
+                    End If
                     Dim ok As Control = sub1.Controls.Find(button, True)(0)
                     ' Clicked after the tick returns, so the timer goes on answering the dialogs the click opens.
                     sub1.BeginInvoke(Sub() ok.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing).Invoke(ok, {EventArgs.Empty}))
