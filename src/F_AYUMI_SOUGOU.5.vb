@@ -308,7 +308,7 @@ Partial Public Class F_AYUMI_SOUGOU
                         textLeft = textLeft - 48
                     Next i
                     ''印刷タイトル行(項目名) 行番号で指定（始まり行番号：終わり行番号）
-                    oldXlsSheet.PageSetup.PrintTitleRows = "$2:$4"
+                    oldXlsSheet.PageSetup.PrintTitleRows = "$2:$5"
 
                     oldXlsBook.Save()
                     oldXlsApp.ScreenUpdating = True
