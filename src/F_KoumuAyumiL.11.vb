@@ -91,6 +91,7 @@ Partial Public Class F_KoumuAyumiL
                     'シートコピー 1から前へさげて行く。
 
                     XlsCreator1.OpenBook(SAVEFN, String.Empty)
+                    Try
                     XlsCreator1.SheetName = "全教科通知表成績入力"
                     'シートイメージ作成関連-------------------------------------------------------
                     Dim SheetId As Integer
@@ -254,7 +255,7 @@ Partial Public Class F_KoumuAyumiL
                             ' three students end with Row at 8, giving RowDelete(7, 43).
                             .RowDelete(Row - 1, 49 - (Row - 1) + 1)
 
-                            Dim AtrColCount As Integer = 4
+                            Dim AtrColCount As Integer = 3
                             If KyokaInfo.HyokaHyotei.Count < 3 Then
                                 AtrColCount = AtrColCount + 3
                             Else
@@ -269,6 +270,10 @@ Partial Public Class F_KoumuAyumiL
                         ' is taken from it.
                         .DeleteSheet(0, 1)
                     End With
+                    Catch
+                        XlsCreator1.CloseBook(False)
+                        Throw
+                    End Try
 
                     ' Closing with True writes the filled book to SAVEFN.
                     XlsCreator1.CloseBook(True)
