@@ -598,7 +598,7 @@ Partial Public Class F_KoumuAyumiL
                 If iAreaCol < 27 Then
                     iFooterDateCol = 27
                 Else
-                    iFooterDateCol = GetFooterGakCol(COL_R_1) + iFooterCount - 1
+                    iFooterDateCol = iAreaCol
                 End If
                 XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iSagyoRow, iFooterDateCol)).Value = "出力日：" + String.Format("{0}/{1}/{2}", Now.Year, Now.Month, Now.Day)
                 XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iSagyoRow, iFooterDateCol)).Attr.HorizontalAlignment = 23  '右寄せ
