@@ -250,9 +250,12 @@ Partial Public Class F_KoumuAyumiL
                     ' Code page 932 is Shift-JIS. With append set to False, an existing file is
                     ' replaced. The whole text is built first, so the file is opened only after
                     ' all lookups are done.
-                    sw.Write(strBuf.ToString)
-                    '閉じる
-                    sw.Close()
+                    Try
+                        sw.Write(strBuf.ToString)
+                    Finally
+                        '閉じる
+                        sw.Close()
+                    End Try
 
                     clsMsg.ShowMessage(Me, clsMsg.メッセージID.CSV出力完了)
 
@@ -356,15 +359,20 @@ Partial Public Class F_KoumuAyumiL
                         StrFileName3,
                         False,
                         System.Text.Encoding.GetEncoding(932))
-                    sw.Write(strBuf.ToString)
-                    '閉じる
-                    sw.Close()
+                    Try
+                        sw.Write(strBuf.ToString)
+                    Finally
+                        '閉じる
+                        sw.Close()
+                    End Try
 
                     clsMsg.ShowMessage(Me, clsMsg.メッセージID.CSV出力完了)
 
 
             End Select
         End If
+
+        Fdlg.Dispose()
 
     End Sub
 
