@@ -26,6 +26,7 @@ Partial Public Class F_KoumuAyumiL
     ''' <summary>Excel出力処理</summary>
     Private Sub ProcExcelElvebex()
 
+        Dim bBookOpen As Boolean = False
         Try
 
             Dim objCondition As DialogResult = Windows.Forms.DialogResult.Cancel
@@ -134,6 +135,7 @@ Partial Public Class F_KoumuAyumiL
                     ' OpenBook is given the path returned by the dialog, not sFromFile. The sheets
                     ' deleted and filled below are those of the file at sSaveFile.
                     XlsCreator1.OpenBook(sSaveFile, String.Empty)
+                    bBookOpen = True
                     Select Case _ExecMode
                         Case 起動モード.通知表
                             ' The template holds at least two sheets. The report-card layout and
@@ -170,12 +172,16 @@ Partial Public Class F_KoumuAyumiL
                             '教科、観点ワークシートの作成
                             C_TCN.L_TC_GAKUSYU_YOSU_KOUMU.SetSchoolEngineCode(G_Gaki)
                             ' Each viewpoint with HyojiFlg 1 takes one row, from E_ROW_HEAD_K
-                            ' down. For a subject-teacher login (先生区分.教科), subjects with no
-                            ' teacher in L_TC_SENKA for G_Nen are skipped before any cell is
-                            ' written, so they use no row.
+                            ' down. Subjects that G_Nen does not use (CheckUseSubject, 外活
+                            ' exempt) and, for a subject-teacher login (先生区分.教科), subjects with
+                            ' no teacher in L_TC_SENKA for G_Nen are skipped before any cell is
+                            ' written, so they use no row, as in the data pass below.
                             For Each cTC In C_TCN.L_TC_GAKUSYU_YOSU_KOUMU.FindList(G_Gaki)
                                 '表示する教科のみ編集
                                 If cTC.HyojiFlg = 1 Then
+                                    If cTC.SubjectCd.ToString <> 教科コード.外活.ToID Then
+                                        If clsUtil.CheckUseSubject(G_Nen, cTC.SubjectCd) = False Then Continue For
+                                    End If
                                     '先生区分が教科の場合は担当教科のみを印刷
                                     If G_TeacherKbn = 先生区分.教科.ToID Then
                                         If DBGlobal.G_TC.L_TC_SENKA.FindData(G_Nen, cTC.SubjectCd).TeacherId = String.Empty Then
@@ -396,8 +402,8 @@ Partial Public Class F_KoumuAyumiL
                                         bHeadRowMerge = True   '使用する教科か否かの初期化
 
                                         ' 教科コード.外活 is exempt from the CheckUseSubject test. The
-                                        ' first pass does not apply CheckUseSubject at all, only
-                                        ' the HyojiFlg and teacher tests.
+                                        ' first pass applies the same test, as well as the
+                                        ' HyojiFlg and teacher tests.
                                         If cTC.SubjectCd.ToString <> 教科コード.外活.ToID Then
                                             If clsUtil.CheckUseSubject(G_Nen, cTC.SubjectCd) = False Then
                                                 '該当の教科を使用しない
@@ -985,7 +991,7 @@ Partial Public Class F_KoumuAyumiL
                                             iRowDataCt = iRowDataCt + 1
 
                                             '評定のマージ
-                                            If XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 3, iColDataCt + 1)).Value = XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 2, iColDataCt + 1)).Value Then
+                                            If clsUtil.GetPKanten(cSY.KantenCd) = 13 AndAlso XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 3, iColDataCt + 1)).Value = XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 2, iColDataCt + 1)).Value Then
                                                 If XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 2, iColDataCt + 1)).Value = XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 1, iColDataCt + 1)).Value Then
                                                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 3, iColDataCt + 1, iRowDataCt - 1, iColDataCt + 1)).Attr.MergeCells = True
                                                     XlsCreator1.Cell(clsUtil.ExlR1C1ToA1(iRowDataCt - 3, iColDataCt + 1, iRowDataCt - 1, iColDataCt + 1)).Attr.VerticalAlignment = VerticalAlignment.Center
@@ -1013,11 +1019,14 @@ Partial Public Class F_KoumuAyumiL
                     ' CloseBook(True) saves the workbook, and the completion message is shown only
                     ' after that call returns.
                     XlsCreator1.CloseBook(True)
+                    bBookOpen = False
                     ShowMessage(Me, メッセージID.MSG0016I)
                 End If
             End If
 
         Catch ex As Exception
+            Windows.Forms.MessageBox.Show(ex.Message)
+            If bBookOpen Then XlsCreator1.CloseBook(False)
 
 
         End Try

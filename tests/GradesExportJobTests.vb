@@ -214,6 +214,10 @@ Public Class GradesExportJobTests
         Assert.Equal({"知識・技能", "要録", "Ａ", "３", "Ｃ"}, {Cell(sh, "G7"), Cell(sh, "H6"), Cell(sh, "H7"), Cell(sh, "I7"), Cell(sh, "H8")})
         ' Each subject's key stands in D beside its name in F (three viewpoint rows a subject).
         Assert.Equal({"502", "国語", "504", "社会", "506", "算数"}, {Cell(sh, "D7"), Cell(sh, "F7"), Cell(sh, "D10"), Cell(sh, "F10"), Cell(sh, "D13"), Cell(sh, "F13")})
+        ' Each subject's grade (I) is merged over its own three rows, also where the next subject's grade is the same.
+        For Each top As Integer In {6, 9, 12, 15}
+            Assert.Contains(sh.MergedRegions, Function(m) m.FirstColumn = 8 AndAlso m.FirstRow = top AndAlso m.LastRow = top + 2)
+        Next
         ' One subject a workbook (教科ごと): the key in F beside the name in G of each pupil's row.
         For Each subject As String In {"社会", "算数"}
             Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "grades_" & Guid.NewGuid().ToString("N") & ".xlsx")
