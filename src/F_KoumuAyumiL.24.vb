@@ -298,11 +298,14 @@ Partial Public Class F_KoumuAyumiL
 																	HyoteiKantenRow - 1, COL_R_5,
 																	Color.Black, 1, False, False, False, True)
 										'教科数で結合
-										FpSpreadGak.ActiveSheet.Cells(StartSubjectCol, COL_Title1).RowSpan = HyoteiKantenRow - 1 - StartSubjectCol + 1
+										If HyoteiKantenRow > StartSubjectCol Then
+											FpSpreadGak.ActiveSheet.Cells(StartSubjectCol, COL_Title1).RowSpan = HyoteiKantenRow - 1 - StartSubjectCol + 1
+										End If
 									End If
 								End If
 								'新しい科目の場合
 								StartSubjectCol = HyoteiKantenRow
+								SubjectCd = SubjectData.SubjectCd
 								' Subject names run vertically here because the merged subject
 								' cell is one column wide and several rows tall.
 								FpSpreadGak.CustomCellSetText(HyoteiKantenRow, COL_Title1, CellHorizontalAlignment.Center, CellVerticalAlignment.Center, TextOrientation.TextTopDownRTL, True, True, "ＭＳ ゴシック", 9, FontStyle.Regular, ImeMode.Disable, True, False)
@@ -339,9 +342,9 @@ Partial Public Class F_KoumuAyumiL
 
 									SetSubjectKantenL(HyoteiKantenRow, SubjectData.SubjectCd, HYOKA_KBN, HyokaData.KantenCd, HyokaData.KantenSeiNmKoumu, StartSubjectCol)
 
-									' SubjectCd is updated only inside the criteria loop, so a
-									' subject with no criteria leaves it holding the previous
-									' subject.
+									' SubjectCd is also set when the subject starts, so a
+									' subject with no criteria still closes with its own
+									' code.
 									SubjectCd = SubjectData.SubjectCd
 									HyoteiKantenRow += 1
 								Next
@@ -364,7 +367,9 @@ Partial Public Class F_KoumuAyumiL
 															Color.Black, 1, False, False, False, True)
 
 								'教科数で結合
-								FpSpreadGak.ActiveSheet.Cells(StartSubjectCol, COL_Title1).RowSpan = HyoteiKantenRow - 1 - StartSubjectCol + 1
+								If HyoteiKantenRow > StartSubjectCol Then
+									FpSpreadGak.ActiveSheet.Cells(StartSubjectCol, COL_Title1).RowSpan = HyoteiKantenRow - 1 - StartSubjectCol + 1
+								End If
 							End If
 						End If
 
@@ -881,7 +886,7 @@ Partial Public Class F_KoumuAyumiL
 				End If
 				FpSpreadGak.ActiveSheet.Cells(r, GetFooterGakCol(c)).BackColor = CLR_Cha
 				'外枠書き
-				If r + 1 = _FooterCount Then
+				If c + 1 = _FooterCount Then
 					FpSpreadR.CustomCellSetLineOnly(ROW_Title3 + 1, c,
 												FpSpreadR.ActiveSheet.RowCount - 1, c,
 												Color.Black, 1, False, False, True, False)
