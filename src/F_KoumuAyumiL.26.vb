@@ -158,7 +158,9 @@ Partial Public Class F_KoumuAyumiL
         Rect = New Rectangle(1, 20, 20, 20 * (intRow - SubjectStaRow + 1) + 1)
         Using bmpText = New Bitmap(Rect.Width, Rect.Height)
             Using Gra = Graphics.FromImage(bmpText)
-                Gra.DrawString(txtSubjectNm, New System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, New Point(1, 20))
+                Using fntSubject As New System.Drawing.Font("ＭＳ ゴシック", 9)
+                    Gra.DrawString(txtSubjectNm, fntSubject, Brushes.Black, New Point(1, 20))
+                End Using
 
                 '画像を張り付け
                 objCell.BackgroundImage = New FarPoint.Win.Picture(CType(bmpText.Clone(), Image), Nothing)
