@@ -34,9 +34,9 @@ Partial Public Class F_KoumuAyumiL
                             If GetSubjectCd(Row, Col) = SubjectCd AndAlso GetGaki(Row, Col) = Gaki AndAlso GetHyokaHyotei(Row, Col) = HYOTEI_KBN Then
                                 Select Case _ExecMode
                                     Case 起動モード.通知表
-                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_AYUMI_HYOTEI.FindData(JidoId, G_Gaki, SubjectCd).Hyotei)
+                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_AYUMI_HYOTEI.FindData(JidoId, Gaki, SubjectCd).Hyotei)
                                     Case 起動モード.指導要録
-                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_SIDO_HYOTEI.FindData(JidoId, G_Gaki, SubjectCd).Hyotei)
+                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_SIDO_HYOTEI.FindData(JidoId, Gaki, SubjectCd).Hyotei)
                                 End Select
                                 ' Footer totals are refreshed after each cell written.
                                 SetFooterInfoL(Row, Col)
@@ -51,9 +51,9 @@ Partial Public Class F_KoumuAyumiL
                             If GetSubjectCd(Row, Col) = SubjectCd AndAlso GetGaki(Row, Col) = Gaki AndAlso GetHyokaHyotei(Row, Col) = HYOTEI_KBN Then
                                 Select Case _ExecMode
                                     Case 起動モード.通知表
-                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_AYUMI_HYOTEI.FindData(JidoId, G_Gaki, SubjectCd).Hyotei)
+                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_AYUMI_HYOTEI.FindData(JidoId, Gaki, SubjectCd).Hyotei)
                                     Case 起動モード.指導要録
-                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_SIDO_HYOTEI.FindData(JidoId, G_Gaki, SubjectCd).Hyotei)
+                                        FpSpreadGak.ActiveSheet.Cells(Row, Col).Value = gfncEmptyCnvInt(C_CL.L_JD_SIDO_HYOTEI.FindData(JidoId, Gaki, SubjectCd).Hyotei)
                                 End Select
                                 SetFooterInfoU(Row, Col)
                             End If
