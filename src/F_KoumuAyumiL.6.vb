@@ -346,6 +346,8 @@ Partial Public Class F_KoumuAyumiL
                 ' Moves left so the next box sits directly against this one.
                 startX = startX - KENIN_WIDTH
             Next
+            format.Dispose()
+            fnt.Dispose()
         End If
 
     End Sub
