@@ -441,6 +441,7 @@ Partial Public Class F_KoumuAyumiL
 
                             col = col + 1
                         Next
+                        If col = StartMergeCol Then Continue For
                         ' The grade column follows the subject's last viewpoint. With grades off,
                         ' the merge stops at the last viewpoint column.
                         If bHyotei = False Then
