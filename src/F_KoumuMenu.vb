@@ -662,7 +662,7 @@ OK:
             'テキストファイルの1レコード読込
             filText = LineInput(filNum)
 
-            filText.Trim()
+            filText = filText.Trim()
 
             _RenkeiTejun.SetText(filText)
 
