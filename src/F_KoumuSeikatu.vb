@@ -664,6 +664,7 @@ Public Class F_KoumuSeikatu
             defCLS.S07 = "1"
         End If
 
+        Call Me.AllClearUndoRedo()  'UNDO
         sprData.SaveToClass(C_CL.L_JD_AYUMI_SEIKATSU)
 
         Call ProcSearch(画面表示理由.再表示, Nothing)
