@@ -525,7 +525,7 @@ Partial Class F_KoumuSettei
         Me.FpSpread1.ClipboardPasteFlg = True
         Me.FpSpread1.ColumnsFromExcel = 2
         Me.FpSpread1.ColumnSplitBoxPolicy = FarPoint.Win.Spread.SplitBoxPolicy.Never
-        Me.FpSpread1.DownKeyAction = ComSpread.ComSpread.移動方向.Ｘ軸正
+        Me.FpSpread1.DownKeyAction = ComSpread.ComSpread.移動方向.Ｙ軸正
         Me.FpSpread1.EditCell = Nothing
         Me.FpSpread1.EditModePermanent = True
         Me.FpSpread1.EditModeReplace = True
