@@ -266,7 +266,7 @@ Public Class F_PrintSetteiEduoSido
         G_TC.L_TC_PRINT_DEFAULT.SetData(_TC_PRINT_DEFAULT)
 
         '具体的評価項目　使用有無の保存
-        wtc_print_default_koumu = G_TC.L_TC_PRINT_DEFAULT.FindData("F_PrintSetteiKomuAyumi")
+        wtc_print_default_koumu = G_TC.L_TC_PRINT_DEFAULT.FindData("F_PrintSetteiEduoSido")
         wtc_print_default_koumu.TeacherId = G_TeacherId
         ' Me.Name is "F_PrintSetteiEduoSido", the same string Form_Load passes to FindData before
         ' it reads S43.
