@@ -125,8 +125,9 @@ Public Class F_PrintSetteiJidoSelect
         If lstJido.Items.Count = 0 Then
             Return
         End If
+        Dim indexesToSelect As List(Of Integer) = _selectedIndexesList
         lstJido.ClearSelected()
-        For Each selectedIndex As Integer In _selectedIndexesList
+        For Each selectedIndex As Integer In indexesToSelect
             ' Indexes beyond the current row count are skipped.
             If selectedIndex >= 0 AndAlso selectedIndex < lstJido.Items.Count Then
                 lstJido.SetSelected(selectedIndex, True)
