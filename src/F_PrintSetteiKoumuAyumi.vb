@@ -284,9 +284,11 @@ Public Class F_PrintSetteiKoumuAyumi
             If _F_KOUMUSETTEI.S01 = "5" AndAlso _PrintMode = 印刷モード.指導要録 Then
                 pnlFnc2.Title = "教科の選択"
                 cmbSubjectCd.Visible = True
-                ' Index 0 requires at least one subject in the combo. With an empty list this
-                ' assignment throws.
-                cmbSubjectCd.SelectedIndex = 0
+                ' Index 0 requires at least one subject in the combo, so an empty list keeps no
+                ' selection.
+                If cmbSubjectCd.Items.Count > 0 Then
+                    cmbSubjectCd.SelectedIndex = 0
+                End If
             Else
                 pnlFnc2.Title = String.Empty
             End If
@@ -698,7 +700,7 @@ Public Class F_PrintSetteiKoumuAyumi
                 ' The combo is visible only on the S01 "5" 指導要録 path. _SubjectCd keeps -1
                 ' otherwise. It is still read when the all-subjects radio is on, so callers use
                 ' kyoka_All to tell the cases apart.
-                If cmbSubjectCd.Visible Then
+                If cmbSubjectCd.Visible AndAlso cmbSubjectCd.SelectedItem IsNot Nothing Then
                     Dim _Subject As SY_SUBJECT = CType(cmbSubjectCd.SelectedItem, SY_SUBJECT)
                     _SubjectCd = _Subject.SubjectCd
                 End If
@@ -911,10 +913,14 @@ Public Class F_PrintSetteiKoumuAyumi
     '印刷設定を更新
     Private Function SetTC_PRINT_DEFAULT_AYUMI() As TC_PRINT_DEFAULT
 
-        ' S01 and S02 hold the level counts read by GetGakDankai and GetHyoteiDankai. They are
-        ' left as found, and only the ten symbols are replaced.
+        ' S01 and S02 hold the level counts read by GetGakDankai and GetHyoteiDankai. A saved
+        ' record keeps them as found, and a new record gets the counts this dialog used.
         Dim _TC_PRINT_DEFAULT As TC_PRINT_DEFAULT = G_TC.L_TC_PRINT_DEFAULT.FindData("F_KantenSettei" & G_Nen.ToString & G_Gaki.ToString)
 
+        If String.IsNullOrEmpty(_TC_PRINT_DEFAULT.TeacherId) Then
+            _TC_PRINT_DEFAULT.S01 = GetGakDankai().ToString
+            _TC_PRINT_DEFAULT.S02 = GetHyoteiDankai().ToString
+        End If
         _TC_PRINT_DEFAULT.TeacherId = G_TeacherId
         _TC_PRINT_DEFAULT.Title = "F_KantenSettei" & G_Nen.ToString & G_Gaki.ToString
         _TC_PRINT_DEFAULT.S11 = txtHyokaA.Text
