@@ -44,7 +44,9 @@ Public Class F_SeikatsuInputAll
         End If
 
         ' Needs at least one configured symbol, otherwise the list is empty.
-        Me.cmbHyoka.SelectedIndex = (0)
+        If Me.cmbHyoka.Items.Count > 0 Then
+            Me.cmbHyoka.SelectedIndex = (0)
+        End If
 
     End Sub
 
@@ -60,6 +62,9 @@ Public Class F_SeikatsuInputAll
 
         ' After OnLoad the list holds only HyokaItem; read Hyoka, not the index, since skipped
         ' symbols shift positions.
+        If Me.cmbHyoka.SelectedIndex < 0 Then
+            Return False
+        End If
         Dim tItem As HyokaItem = Me.cmbHyoka.Items(Me.cmbHyoka.SelectedIndex)
 
         Me.P_Hyoka = tItem.Hyoka
