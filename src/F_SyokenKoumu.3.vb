@@ -611,7 +611,7 @@ Partial Public Class F_SyokenKoumu
         If _JidoBunrei Is Nothing Then
             _JidoBunrei = New ComDialog.ComJidoBunrei
 
-            Dim formPos As Point = Me.btnClose.PointToScreen(Me.btnClose.Location)
+            Dim formPos As Point = Me.btnClose.PointToScreen(Point.Empty)
 
 
             _JidoBunrei.StartPosition = FormStartPosition.Manual
