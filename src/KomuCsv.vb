@@ -9,7 +9,7 @@ Public Class KomuCsv
             End If
             ' Every field is wrapped in double quotes, even empty ones; for example,
             ' AddLine("1","A") gives "1","A".
-            _Text.Append("""" + strData(i) + """")
+            _Text.Append("""" + (strData(i) & "").Replace("""", """""") + """")
 
         Next
 

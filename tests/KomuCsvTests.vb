@@ -5,7 +5,7 @@ Public Class KomuCsvTests
     Public Sub AddLineQuotesEveryFieldAndEndsTheRecord()
         Dim csv As New KomuCsv()
         csv.AddLine("1", "", "山田")
-        csv.AddLine("2")
-        Assert.Equal("""1"","""",""山田""" & Environment.NewLine & """2""" & Environment.NewLine, csv.ToString())
+        csv.AddLine("2", "a""b")
+        Assert.Equal("""1"","""",""山田""" & Environment.NewLine & """2"",""a""""b""" & Environment.NewLine, csv.ToString())
     End Sub
 End Class
