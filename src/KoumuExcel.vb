@@ -131,6 +131,7 @@ Public Class KoumuExcel
 
         Dim lstHyokaHyotei = New LIST_HyokaHyotei
         For Each subjectCd In P_TCN.L_TC_GAKUSYU_YOSU_KOUMU.GetSubjects(GL.G_Gaki)
+            If prmSubject IsNot Nothing AndAlso Not prmSubject.Contains(subjectCd) Then Continue For
             Dim clsSY_SUBJECT = DBGlobal.G_SY.L_SY_SUBJECT.FindData(subjectCd)
             Dim tcGakusyuYosu = P_TCN.L_TC_GAKUSYU_YOSU_KOUMU.GetSubject(GL.G_Gaki, subjectCd)
             Dim subJect As New HyokaHyoteiSubject(tcGakusyuYosu.SubjectCd, tcGakusyuYosu.SubjectNm)
