@@ -79,8 +79,8 @@ Public Class SeikatuColumnFooterSpread
         Me.ActiveSheet.Rows(2, Me.ActiveSheet.RowCount - 1).Height = main.ActiveSheet.Rows(2).Height
 
         Me.ActiveSheet.Columns(0).Width = main.ActiveSheet.Columns(colComment).Width
-        Me.ActiveSheet.Columns(1).Width = main.ActiveSheet.Columns(colComment).Width
-        Me.ActiveSheet.Columns(2).Width = main.ActiveSheet.Columns(colComment).Width
+        Me.ActiveSheet.Columns(1).Width = main.ActiveSheet.Columns(colMaru).Width
+        Me.ActiveSheet.Columns(2).Width = main.ActiveSheet.Columns(colBikou).Width
 #End Region
 
 #Region "ヘッダー部分の設定"
