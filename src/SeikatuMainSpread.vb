@@ -715,9 +715,9 @@ Public Class SeikatuMainSpread
             intRow = ActiveSheet.ActiveRowIndex
             intCol = ActiveSheet.ActiveColumnIndex
 
-            ' Only the Value is cleared here. The Tag is reset when OnLeaveCell or OnValidating
-            ' maps the emptied text back.
+            ' Both the Value and the Tag are cleared here, so the totals below see the empty code.
             ActiveSheet.Cells(intRow, intCol).Value = String.Empty
+            ActiveSheet.Cells(intRow, intCol).Tag = String.Empty
 
 
             DEF = G_TC.L_TC_PRINT_DEFAULT.校務支援生活のようす評価記号()
@@ -1230,10 +1230,15 @@ Public Class SeikatuMainSpread
         With exl
 
             ' 横の全内容
+            intExRow = intExTop + 1
             For intSpRow = 2 To RowA - 1
+                ' Hidden rows are skipped, matching the compacted pupil rows.
+                If ActiveSheet.Rows(intSpRow).Visible = False Then
+                    Continue For
+                End If
+                intExRow = intExRow + 1
                 ' Per-row totals are copied as already computed in the sheet.
                 For intSpCol = ColA To ColC
-                    intExRow = intSpRow + intExTop
                     intExCol = intSpCol + intExLeft
                     .SetValue(intExRow, intExCol, ActiveSheet.Cells(intSpRow, intSpCol).Value)
                     .HorizontalAlignment(intExRow, intExCol) = ExcelCreator.HorizontalAlignment.Center
@@ -1451,6 +1456,9 @@ Public Class SeikatuMainSpread
 
                     intPrintKeninX = intPrintKeninX - 60
                 Next
+
+                strFont.Dispose()
+                strFormat.Dispose()
             End If
         End If
 
