@@ -529,7 +529,7 @@ Partial Public Class F_AYUMI_SOUGOU
         End If
         '▲▲▲↑
 
-        clsMsg.ShowMessage(Me, MS.clsMsg.メッセージID.KENIN_T_HEIGHT_EX)
+        clsMsg.ShowMessage(Me, MS.clsMsg.メッセージID.MSG0016I)
 
     End Sub
 #End Region

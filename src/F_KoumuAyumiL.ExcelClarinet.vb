@@ -265,7 +265,7 @@ Partial Public Class F_KoumuAyumiL
                     ' Closing with True writes the book to the chosen path before the completion
                     ' message is shown.
                     XlsCreator1.CloseBook(True)
-                    ShowMessage(Me, 16)
+                    ShowMessage(Me, メッセージID.MSG0016I)
                 End If
             Else
                 ' The selection is kept even on cancel, so the next time the dialog opens it

@@ -616,7 +616,7 @@ Partial Public Class F_KoumuAyumiL
             XlsCreator1.CloseBook(True)
 
             'Excel出力終了
-            Call clsMsg.ShowMessage(Me, 16)        'EXCELを出力しました。
+            Call clsMsg.ShowMessage(Me, clsMsg.メッセージID.MSG0016I)        'EXCELを出力しました。
         End If
     End Sub
 #End Region

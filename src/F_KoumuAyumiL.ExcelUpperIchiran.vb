@@ -400,7 +400,7 @@ Partial Public Class F_KoumuAyumiL
 
         ' Shown only after the book is saved and closed and ProcExcelKenin has received the saved
         ' path.
-        clsMsg.ShowMessage(Me, 16)
+        clsMsg.ShowMessage(Me, clsMsg.メッセージID.MSG0016I)
     End Sub
 
 #End Region

@@ -736,7 +736,7 @@ Partial Public Class F_SyokenKoumu
         End If
 
         ' Answering No leaves both the grid and the undo history untouched.
-        If ComShare.MS.clsMsg.ShowMessage(Me, 378) = DialogResult.No Then
+        If ComShare.MS.clsMsg.ShowMessage(Me, ComShare.MS.clsMsg.メッセージID.全貼り付け確認) = DialogResult.No Then
             Exit Sub
         End If
 

@@ -269,7 +269,7 @@ Partial Public Class F_SyokenKoumu
             Writer.Close()
 
             '　終了メッセージを表示
-            clsMsg.ShowMessage(Me, 444)
+            clsMsg.ShowMessage(Me, clsMsg.メッセージID.CSV出力完了)
 
         End Using
     End Sub

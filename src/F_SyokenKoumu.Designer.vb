@@ -483,7 +483,7 @@ Partial Class F_SyokenKoumu
         Me.pnlFontControlMeya.Name = "pnlFontControlMeya"
         Me.pnlFontControlMeya.Padding = New System.Windows.Forms.Padding(10)
         Me.pnlFontControlMeya.Size = New System.Drawing.Size(212, 65)
-        Me.pnlFontControlMeya.TabIndex = KENIN_T_HEIGHT_EX
+        Me.pnlFontControlMeya.TabIndex = 16
         Me.pnlFontControlMeya.Title = "入力した文字数"
         '
         'lblMeyasu

@@ -728,7 +728,7 @@ Partial Public Class F_SyokenKoumu
         ' Passing True writes the book to the chosen path; the completion message is only shown
         ' after that.
         XlsCreator1.CloseBook(True)
-        ShowMessage(Me, KENIN_T_HEIGHT_EX)
+        ShowMessage(Me, clsMsg.メッセージID.MSG0016I)
 
     End Sub
 

@@ -22,7 +22,6 @@ Namespace ComShare.MS
             MSG014I = 14
             MSG16 = 16
             MSG0016I = MSG16
-            KENIN_T_HEIGHT_EX = MSG16
             Excel出力完了 = MSG16
             エクセル完了 = MSG16
             I_Excel作成完了 = MSG16
