@@ -106,9 +106,7 @@ Partial Public Class F_AYUMI_SOUGOU
                 XlsCreator1.Cell("O4:R4").Attr.MergeCells = True
             End If
 
-            ''## ## ## ## 改善２ ## ## ## ##
             ''  備考消去
-            ''## ## ## ## ## ## ## ## ## ##
 
             ''出力
             Dim dr As DataRow
@@ -144,10 +142,8 @@ Partial Public Class F_AYUMI_SOUGOU
                     XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 18)).Value = dr("GyojiM9").ToString
                 Else
 
-                    ''## ## ## ## 改善２ ## ## ## ##
                     ''  備考は１件のデータとする
                     ''  備考記録4列を横方向に結合する
-                    ''## ## ## ## ## ## ## ## ## ##
                     XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 3)).Value = dr("GkatsuM9").ToString
                     XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 7)).Value = dr("JkatsuM9").ToString
                     XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 11)).Value = dr("CkatsuM9").ToString
@@ -173,9 +169,7 @@ Partial Public Class F_AYUMI_SOUGOU
                     XlsCreator1.Cell("A" & (i + 5).ToString & ":" & "R" & (i + 5).ToString).Attr.LineBottom(AdvanceSoftware.ExcelCreator.BorderStyle.Thin, AdvanceSoftware.ExcelCreator.xlColor.Black)
                 End If
             Next i
-            ''## ## ## ## 改善４ ## ## ## ##
             ''  児童名５行目付近に罫線を追加
-            ''## ## ## ## ## ## ## ## ## ##
             If iRowPos <= 49 Then
                 ' Removes the unused template rows below the last pupil, up to row 49. Example: 12
                 ' pupils leave iRowPos = 17, so 33 rows are removed from 16, and row 16, the last
@@ -187,7 +181,7 @@ Partial Public Class F_AYUMI_SOUGOU
 
             If _ExecMode = 起動モード.指導要録 Then
 
-                ''(追加要件)印刷日指定　※ 指導要録のみ追加対応（通知表は後日作成予定）
+                ''印刷日指定　※ 指導要録のみ
                 XlsCreator1.Cell("R" & (iRowPos + 1).ToString).Value = "出力日:" & String.Format("{0}/{1}/{2}", Now.Year, Now.Month.ToString.PadLeft(2, CChar("0")), Now.Day.ToString.PadLeft(2, CChar("0")))
                 XlsCreator1.Cell("R" & (iRowPos + 1).ToString).Attr.FontPoint = 11.0
                 XlsCreator1.Cell("R" & (iRowPos + 1).ToString).Attr.FontStyle = AdvanceSoftware.ExcelCreator.FontStyle.Bold

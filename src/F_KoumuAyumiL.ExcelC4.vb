@@ -424,7 +424,6 @@ Partial Public Class F_KoumuAyumiL
                                     End If
                                 End If
 
-                                '<256号対応>
                                 Dim jh_t As ComClass.JD_SIDO_HYOKA = C_CL.L_JD_SIDO_HYOKA.FindData(jd.JidoId, G_Gaki, skn.SubjectCd, skn.PKantenCd)
                                 ' Unlike report card mode, the evaluation is looked up by the
                                 ' viewpoint's PKantenCd.
