@@ -67,7 +67,7 @@ Partial Public Class F_AYUMI_SOUGOU
             End If
 
             ''学期セル設定(通知表)
-            If CType(rdbGaki1, RadioButton).Checked = True Then
+            If rdbGaki1.Checked = True Then
 
                 For Each stcSY_GAKI As ComSys.SY_GAKI In ComDB.DBGlobal.G_SY.L_SY_GAKI.FindList(ComDB.DBGlobal.G_TC.D_TC_INFO.Gakisei)
                     ' Only terms 1 to 3 are written. Any other Gaki value is ignored, and a
@@ -119,7 +119,7 @@ Partial Public Class F_AYUMI_SOUGOU
                 XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 1)).Value = System.Convert.ToInt32(dr("MeiboNo").ToString)
                 XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 2)).Value = dr("JidoNm").ToString
 
-                If CType(rdbGaki1, RadioButton).Checked = True Then
+                If rdbGaki1.Checked = True Then
 
                     XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 3)).Value = dr("GkatsuM1").ToString
                     XlsCreator1.Cell(ComShare.clsUtil.ExlR1C1ToA1(iRowPos, 4)).Value = dr("GkatsuM2").ToString

@@ -64,10 +64,10 @@ Partial Public Class F_KoumuAyumiL
                 'プロパティに引数を設定
                 frmJK.P_TCN = C_TCN
                 frmJK.C_CL = C_CL
-                frmJK.chkTenFlg = CType(chkTenFlg, CheckBox).Checked
+                frmJK.chkTenFlg = chkTenFlg.Checked
                 frmJK._TC_PRINT_DEFAULT = _TC_PRINT_DEFAULT
 
-                frmJK.HyoteiVisible = Not CType(chkHyotei, CheckBox).Checked
+                frmJK.HyoteiVisible = Not chkHyotei.Checked
                 Select Case _ExecMode
                     Case 起動モード.通知表
                         frmJK.PrintMode = F_PrintSetteiKoumuAyumi.印刷モード.学習
@@ -281,7 +281,7 @@ Partial Public Class F_KoumuAyumiL
                             iMgrGakki = -1
                             iLoopIdx = 0
                             For Each jCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                If CType(chkTenFlg, CheckBox).Checked = True Then
+                                If chkTenFlg.Checked = True Then
                                     If jCL.TenFlg = 1 Then Continue For
                                 End If
 
@@ -338,7 +338,7 @@ Partial Public Class F_KoumuAyumiL
                             ' student's data is written at the column where that pass put the
                             ' student's header.
                             For Each jCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                If CType(chkTenFlg, CheckBox).Checked = True Then
+                                If chkTenFlg.Checked = True Then
                                     If jCL.TenFlg = 1 Then Continue For
                                 End If
                                 iMgrGakki = iMgrGakki + 1
@@ -637,7 +637,7 @@ Partial Public Class F_KoumuAyumiL
                                             ' therefore belongs to the same student as row N of
                                             ' the student information written further down.
                                             For Each cCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                                If CType(chkTenFlg, CheckBox).Checked = True Then
+                                                If chkTenFlg.Checked = True Then
                                                     If cCL.TenFlg = 1 Then Continue For
                                                 End If
                                                 iMgrGakki = iMgrGakki + 1
@@ -671,7 +671,7 @@ Partial Public Class F_KoumuAyumiL
                                     iLoopIdx = 0
 
                                     For Each cCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                        If CType(chkTenFlg, CheckBox).Checked = True Then
+                                        If chkTenFlg.Checked = True Then
                                             If cCL.TenFlg = 1 Then Continue For
                                         End If
                                         iMgrGakki = iMgrGakki + 1
@@ -699,7 +699,7 @@ Partial Public Class F_KoumuAyumiL
                                         iMgrGakki = -1
                                         iLoopIdx = 0
                                         For Each cCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                            If CType(chkTenFlg, CheckBox).Checked = True Then
+                                            If chkTenFlg.Checked = True Then
                                                 If cCL.TenFlg = 1 Then Continue For
                                             End If
                                             iMgrGakki = iMgrGakki + 1
@@ -728,7 +728,7 @@ Partial Public Class F_KoumuAyumiL
                                 ' above, so each student's information sits on the row that holds
                                 ' that student's evaluations.
                                 For Each cCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                    If CType(chkTenFlg, CheckBox).Checked = True Then
+                                    If chkTenFlg.Checked = True Then
                                         If cCL.TenFlg = 1 Then Continue For
                                     End If
                                     iMgrGakki = iMgrGakki + 1
@@ -882,7 +882,7 @@ Partial Public Class F_KoumuAyumiL
                                 ' Each student takes two columns here, 要録 and 評定. Number, key
                                 ' number and name are copied or merged across both columns.
                                 For Each cCL In C_CL.L_JD_BASE.FindList(G_ClassId)
-                                    If CType(chkTenFlg, CheckBox).Checked = True Then
+                                    If chkTenFlg.Checked = True Then
                                         If cCL.TenFlg = 1 Then Continue For
                                     End If
                                     iMgrGakki = iMgrGakki + 1

@@ -291,7 +291,7 @@ Partial Public Class F_KoumuAyumiL
                 Me.SetFooterInfoU(-1, -1)
         End Select
         ' Puts the sheet back into edit mode after the paste.
-        CType(Me.FpSpreadGak, FarPoint.Win.Spread.FpSpread).EditMode = True
+        Me.FpSpreadGak.EditMode = True
     End Sub
 
 #End Region

@@ -16,11 +16,11 @@ Public Class SidoPasteDao
     ''' <param name="frmObj"></param>
     Public Overrides Sub gakiPaste(ByVal frmObj As PRJ_Sido.F_PasteOption)
         '右側のフレームは、セリフをクリックしたものは、All転記します。
-        CType(frm, ComControl.ComHimaFormB).ClearUndoRedo()
+        frm.ClearUndoRedo()
         ' JidoId of the pupil on the active row, read from the Tag of the コード column.
         Dim syokenId As String = frm.FpSpread1_Sheet1.Cells(frm.FpSpread1_Sheet1.ActiveRowIndex, F_SyokenKoumu.列.コード).Tag.ToString
         '対象選択-児童なら、該当クラスを全て転記
-        Dim result As ComDB.MyLList(Of ComClass.JD_BASE) = CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_BASE.FindList(GL.clsGlobal.G_ClassId)
+        Dim result As ComDB.MyLList(Of ComClass.JD_BASE) = frm.C_CL.L_JD_BASE.FindList(GL.clsGlobal.G_ClassId)
 
         '転記範囲　1-3期
         For Each db As ComClass.JD_BASE In result
@@ -34,8 +34,8 @@ Public Class SidoPasteDao
             ' nothing, and pasting again appends the same text a second time.
             For i As Integer = 1 To 3
                 '1-3期の所見を年間の所見に追記する
-                Dim data As ComClass.JD_INFO = CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_INFO.FindData(i, db.JidoId)
-                Dim data_zen As ComClass.JD_INFO = CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_INFO.FindData(9, db.JidoId)
+                Dim data As ComClass.JD_INFO = frm.C_CL.L_JD_INFO.FindData(i, db.JidoId)
+                Dim data_zen As ComClass.JD_INFO = frm.C_CL.L_JD_INFO.FindData(9, db.JidoId)
 
                 ' Setting JidoId and Gaki makes SetData store the result as this pupil's gaki 9
                 ' record.
@@ -45,7 +45,7 @@ Public Class SidoPasteDao
                 '総合所見
                 data_zen.Syoken = PasteJidoInfo(data_zen.Syoken, data.Syoken, "", "")
 
-                CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_INFO.SetData(data_zen)
+                frm.C_CL.L_JD_INFO.SetData(data_zen)
             Next
         Next
 
@@ -53,7 +53,7 @@ Public Class SidoPasteDao
 
     Public Overrides Sub wordChanged(frmObj As PRJ_Sido.F_EndWordChangedSettei)
         '右側のフレームは、セリフをクリックしたものは、All転記します。
-        CType(frm, ComControl.ComHimaFormB).AllClearUndoRedo()
+        frm.AllClearUndoRedo()
 
         '文字変換処理のクラス
         Dim sidoChanged As PRJ_Sido.EndWordChanged = Nothing
@@ -62,7 +62,7 @@ Public Class SidoPasteDao
         '選択児童のContent
         Dim syokenId As String = frm.FpSpread1_Sheet1.Cells(frm.FpSpread1_Sheet1.ActiveRowIndex, F_SyokenKoumu.列.コード).Tag.ToString
         '対象選択-児童なら、該当クラスを全て変換
-        Dim result As ComDB.MyLList(Of ComClass.JD_BASE) = CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_BASE.FindList(GL.clsGlobal.G_ClassId)
+        Dim result As ComDB.MyLList(Of ComClass.JD_BASE) = frm.C_CL.L_JD_BASE.FindList(GL.clsGlobal.G_ClassId)
         For Each db As ComClass.JD_BASE In result
             ' Here only 単独 narrows the work to the active pupil, and any other choice processes
             ' the whole class. gakiPaste does the opposite and narrows unless 全員 is chosen.
@@ -72,7 +72,7 @@ Public Class SidoPasteDao
             End If
 
             ' Only the current term, G_Gaki, is converted.
-            Dim data As ComClass.JD_INFO = CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_INFO.FindData(GL.clsGlobal.G_Gaki, db.JidoId)
+            Dim data As ComClass.JD_INFO = frm.C_CL.L_JD_INFO.FindData(GL.clsGlobal.G_Gaki, db.JidoId)
 
             data.JidoId = db.JidoId
             data.Gaki = GL.clsGlobal.G_Gaki
@@ -138,7 +138,7 @@ Public Class SidoPasteDao
                         data.DotokuSyoken = sidoChanged.getEndWordChanged(frmObj.changedDto)
                     End If
             End Select
-            CType(frm, ComControl.ComHimaFormB).C_CL.L_JD_INFO.SetData(data)
+            frm.C_CL.L_JD_INFO.SetData(data)
         Next
     End Sub
 
