@@ -551,8 +551,9 @@ Partial Public Class F_KoumuAyumiL
                                 ' Columns are deleted from the highest offset back toward
                                 ' iColDataCt, so the offsets used by later deletions still point
                                 ' at the columns they were meant for. iIFMDTWidth adds up the
-                                ' columns removed. Any term system other than 三学期 always loses two
-                                ' columns at offset 3, whatever the checkboxes say.
+                                ' columns removed. ColumnDelete counts columns from 0, so index
+                                ' iColDataCt + 3 is the column at offset 4. Any term system other than
+                                ' 三学期 always loses the two third-term columns, whatever the checkboxes say.
                                 Select Case DBGlobal.G_TC.D_TC_INFO.Gakisei
                                     Case CInt(学期制.三学期.ToID)
                                         If bPrintGakki3 = False Then
@@ -999,8 +1000,8 @@ Partial Public Class F_KoumuAyumiL
                                             End If
                                         End If
                                     Next
-                                    ' When bPrintType is True, the column at iColDataCt is deleted
-                                    ' and the column to its right moves into its place. The next
+                                    ' When bPrintType is True, ColumnDelete, which counts from 0,
+                                    ' removes the grade column iColDataCt + 1 and the evaluation stays. The next
                                     ' student then starts one column later instead of two.
                                     If bPrintType = False Then
                                         iColDataCt = iColDataCt + 2
