@@ -644,11 +644,14 @@ Partial Public Class F_KoumuAyumiL
 																	ROW_D_5, HyoteiKantenCol - 1,
 																	Color.Black, 1, False, False, True, False)
 										'教科数で結合
-										FpSpreadGak.ActiveSheet.Cells(ROW_Title1, StartSubjectCol).ColumnSpan = HyoteiKantenCol - 1 - StartSubjectCol + 1
+										If HyoteiKantenCol > StartSubjectCol Then
+											FpSpreadGak.ActiveSheet.Cells(ROW_Title1, StartSubjectCol).ColumnSpan = HyoteiKantenCol - 1 - StartSubjectCol + 1
+										End If
 									End If
 								End If
 								'新しい科目の場合
 								StartSubjectCol = HyoteiKantenCol
+								SubjectCd = SubjectData.SubjectCd
 								FpSpreadGak.CustomCellSetText(ROW_Title1, HyoteiKantenCol, CellHorizontalAlignment.Center, CellVerticalAlignment.Center, TextOrientation.TextHorizontal, True, True, "ＭＳ ゴシック", 9, FontStyle.Regular, ImeMode.Disable, True, False)
 								If String.IsNullOrEmpty(SY_TC_PRINT_DEFAULT.TeacherId) = True Then
 									FpSpreadGak.ActiveSheet.Cells(ROW_Title1, HyoteiKantenCol).Value = SubjectData.SubjectNm
@@ -683,7 +686,6 @@ Partial Public Class F_KoumuAyumiL
 
 									SetSubjectKantenU(HyoteiKantenCol, SubjectData.SubjectCd, HYOKA_KBN, HyokaData.KantenCd, HyokaData.KantenSeiNmKoumu, StartSubjectCol)
 
-									SubjectCd = SubjectData.SubjectCd
 									HyoteiKantenCol += 1
 								Next
 							End If
@@ -706,7 +708,9 @@ Partial Public Class F_KoumuAyumiL
 															Color.Black, 1, False, False, True, False)
 
 								'教科数で結合
-								FpSpreadGak.ActiveSheet.Cells(ROW_Title1, StartSubjectCol).ColumnSpan = HyoteiKantenCol - 1 - StartSubjectCol + 1
+								If HyoteiKantenCol > StartSubjectCol Then
+									FpSpreadGak.ActiveSheet.Cells(ROW_Title1, StartSubjectCol).ColumnSpan = HyoteiKantenCol - 1 - StartSubjectCol + 1
+								End If
 							End If
 						End If
 
