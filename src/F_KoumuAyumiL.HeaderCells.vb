@@ -342,10 +342,6 @@ Partial Public Class F_KoumuAyumiL
 
 									SetSubjectKantenL(HyoteiKantenRow, SubjectData.SubjectCd, HYOKA_KBN, HyokaData.KantenCd, HyokaData.KantenSeiNmKoumu, StartSubjectCol)
 
-									' SubjectCd is also set when the subject starts, so a
-									' subject with no criteria still closes with its own
-									' code.
-									SubjectCd = SubjectData.SubjectCd
 									HyoteiKantenRow += 1
 								Next
 							End If
