@@ -294,7 +294,7 @@ Partial Public Class F_AYUMI_SOUGOU
             If lenCnt = 5 OrElse rowcnt.Equals(dt.Rows.Count - 1) Then
                 If Not (_ExecMode = 起動モード.通知表 AndAlso Shido.S01 = "4") Then
                     '枠
-                    Dim selRange As String = "A" & (rowcnt + 5).ToString & ":" & maxretu & (rowcnt + 5).ToString
+                    Dim selRange As String = "A" & (rowcnt + 4).ToString & ":" & maxretu & (rowcnt + 4).ToString
                     XlsCreator1.Cell(selRange).Attr.LineBottom(AdvanceSoftware.ExcelCreator.BorderStyle.xlThin, AdvanceSoftware.ExcelCreator.xlColor.xlBlack)
                 Else
                     '枠

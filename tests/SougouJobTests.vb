@@ -136,6 +136,8 @@ Public Class SougouJobTests
             Assert.Equal("委員", sh.GetRow(4).GetCell(2).StringCellValue)
             Assert.Equal("朝の会の司会をした。", sh.GetRow(4).GetCell(3).StringCellValue)
             Assert.Equal("明るく過ごした。", sh.GetRow(4).GetCell(10).StringCellValue)
+            ' A line closes each five pupils, under the fifth (row 9).
+            Assert.Equal(NPOI.SS.UserModel.BorderStyle.Thin, sh.GetRow(8).GetCell(0).CellStyle.BorderBottom)
             Dim texts As List(Of String) = DirectCast(sh.CreateDrawingPatriarch(), XSSFDrawing).GetShapes().OfType(Of XSSFSimpleShape)().Select(Function(s) s.Text).ToList()
             Assert.Contains("校長", texts)
             Assert.Contains("担任", texts)
