@@ -143,6 +143,11 @@ Public Class SeikatuYosuSetteiSpread
         If blnDown = True Then
             pre = col + 1
         End If
+        ' A row that LoadData left without a record neither moves nor takes another's place.
+        If Me.ActiveSheet.Rows(col).Tag Is Nothing OrElse Me.ActiveSheet.Rows(pre).Tag Is Nothing Then
+            Me.Focus()
+            Exit Sub
+        End If
         ' The check states and texts go into both records before the swap because DisplayData redraws
         ' the row from the record. Without this, unsaved changes in the two rows would be lost.
         DataPreAdd = Me.ActiveSheet.Rows(col).Tag
@@ -241,12 +246,13 @@ Public Class SeikatuYosuSetteiSpread
     End Sub
 
     ''' <summary>
-    ''' Copies every row from 1 to 25 back into its Tag record. Sort becomes the grid row, so the
+    ''' Copies every row from 1 to 25 that holds a record back into its Tag. Sort becomes the grid row, so the
     ''' on-screen order after moves is the order that gets saved.
     ''' </summary>
     Public Sub SaveToClass()
         For intRow As Integer = 1 To Me.ActiveSheet.RowCount - 1
             Dim Data As TC_SEIKATSU_YOSU_SAVE = Me.ActiveSheet.Rows(intRow).Tag
+            If Data Is Nothing Then Continue For
 
             If CBool(Me.ActiveSheet.Cells(intRow, 1).Value) Then
                 Data.HyojiFlg = 1

@@ -65,6 +65,23 @@ Public Class SeikatuJobTests
     End Sub
 
     <Fact>
+    Public Sub ATeachersTwoStoredItemsStayPutBesideTheEmptyRowsAndAreSaved()
+        Dim db As clsDB = Setup()
+        db.Execute("INSERT INTO M_SEIKATSU_YOSU_SAVE (TeacherId, Nen, Gaki, RenNo, Komoku, Sort) VALUES (@p0, 4, 9, 1, '読書', 1), (@p0, 4, 9, 2, '運動', 2)", TEACHER)
+        Using frm As New F_SeikatuSettei
+            frm.Show()
+            Dim spr As SeikatuYosuSetteiSpread = Field(Of SeikatuYosuSetteiSpread)(frm, "sprData")
+            spr.ActiveSheet.SetActiveCell(2, 3)
+            spr.MoveUpDown(True)
+            spr.ActiveSheet.SetActiveCell(3, 3)
+            spr.MoveUpDown(False)
+            Assert.Equal("運動", spr.ActiveSheet.Cells(2, 3).Text)
+            Run(frm, "SaveData")
+        End Using
+        Assert.Equal(2, CInt(db.Fill("SELECT COUNT(*) AS n FROM M_SEIKATSU_YOSU_SAVE WHERE Gaki = 9").Rows(0)("n")))
+    End Sub
+
+    <Fact>
     Public Sub ATeacherWithNoStoredSymbolsGetsTheProgramsOwn()
         Dim db As clsDB = Setup()
         DBGlobal.Login(db, TEACHER)
