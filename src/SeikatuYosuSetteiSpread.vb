@@ -246,8 +246,8 @@ Public Class SeikatuYosuSetteiSpread
     End Sub
 
     ''' <summary>
-    ''' Copies every row from 1 to 25 that holds a record back into its Tag. Sort becomes the grid row, so the
-    ''' on-screen order after moves is the order that gets saved.
+    ''' Copies every row from 1 to 25 that holds a record back into its Tag. Sort becomes the grid
+    ''' row, so the on-screen order after moves is the order that gets saved.
     ''' </summary>
     Public Sub SaveToClass()
         For intRow As Integer = 1 To Me.ActiveSheet.RowCount - 1
